@@ -156,7 +156,6 @@ Partial Class EligibilityAssessmentView
         '
         Me.bsGrowingSeason.AllowNew = False
         Me.bsGrowingSeason.DataMember = "cFMGrowingSeasonList"
-        Me.bsGrowingSeason.DataSource = GetType(TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)
         '
         'chkChild36to47
         '
@@ -652,7 +651,6 @@ Partial Class EligibilityAssessmentView
         'bsFMGrowingCounty
         '
         Me.bsFMGrowingCounty.DataMember = "cFMGrowingSeasonCountyList"
-        Me.bsFMGrowingCounty.DataSource = GetType(TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeason)
         '
         'hpHelp
         '

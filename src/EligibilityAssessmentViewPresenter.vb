@@ -123,7 +123,7 @@ Public Class EligibilityAssessmentViewPresenter
         End If
 
         'Sort the county List
-        _eligibilityAssessmentEntity.cCountyReadOnlyList.SortList("Name", ComponentModel.ListSortDirection.Ascending)
+        _eligibilityAssessmentEntity.cCountyReadOnlyList.SortList("Name", System.ComponentModel.ListSortDirection.Ascending)
 
         ' Get UI Output images
         GetUIOutputImages()
@@ -152,7 +152,7 @@ Public Class EligibilityAssessmentViewPresenter
         Get
             ' Sorts the shared list in place on every read and returns the same list object,
             ' so other holders of the list see the new order.
-            data.cCountyReadOnlyList.SortList("Name", ComponentModel.ListSortDirection.Ascending)
+            data.cCountyReadOnlyList.SortList("Name", System.ComponentModel.ListSortDirection.Ascending)
             Return data.cCountyReadOnlyList
         End Get
     End Property

@@ -264,7 +264,6 @@ Partial Class FMAssessment
         'bsFMGrowingCounty
         '
         Me.bsFMGrowingCounty.DataMember = "cFMGrowingSeasonCountyList"
-        Me.bsFMGrowingCounty.DataSource = GetType(TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeason)
         '
         'DataGridViewTextBoxColumn1
         '

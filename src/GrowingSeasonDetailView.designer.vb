@@ -90,7 +90,6 @@ Partial Class GrowingSeasonDetailView
         '
         Me.bsGrowingSeason.AllowNew = False
         Me.bsGrowingSeason.DataMember = "cFMGrowingSeasonList"
-        Me.bsGrowingSeason.DataSource = GetType(TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)
         '
         'dtSeasonStart
         '

@@ -197,7 +197,7 @@ Public Class GrowingSeasonDetailView
     ''' The checkbox is always disabled here, even when unlocking; only the Edit click enables
     ''' it again.
     ''' </summary>
-    Protected Overloads Overrides Sub MakeReadOnly(ByVal value As Boolean)
+    Protected Overloads Overrides Sub MakeReadOnly(ByVal value As Boolean) Implements IGrowingSeasonDetailView.MakeReadOnly
 
         chkDeactivate.Enabled = False
         MakeReadOnlyExceptDeactivate(value)

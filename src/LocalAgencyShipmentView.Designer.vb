@@ -124,13 +124,11 @@ Partial Class LocalAgencyShipmentView
         '
         Me.bsFmGrowingSeasonHeader.AllowNew = False
         Me.bsFmGrowingSeasonHeader.DataMember = "FilteredFMHeaderList"
-        Me.bsFmGrowingSeasonHeader.DataSource = GetType(TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeason)
         '
         'bsGrowingSeason
         '
         Me.bsGrowingSeason.AllowNew = False
         Me.bsGrowingSeason.DataMember = "cFMGrowingSeasonList"
-        Me.bsGrowingSeason.DataSource = GetType(TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)
         '
         'grpBooksQuantity
         '
@@ -299,7 +297,6 @@ Partial Class LocalAgencyShipmentView
         '
         Me.bsFmGrowingSeasonDetail.AllowNew = True
         Me.bsFmGrowingSeasonDetail.DataMember = "cFMAgencyGrowingSeasonDetailList"
-        Me.bsFmGrowingSeasonDetail.DataSource = GetType(TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMAgencyGrowingSeasonHeader)
         '
         'grdShipment
         '

@@ -1,0 +1,88 @@
+' Test helpers: the example host as the tests start it, and answers to the module's message boxes.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the example host and pumps its window messages.
+''' </summary>
+Public Module TestHost
+
+    ''' <summary>
+    ''' A shown host window with the module loaded and a fresh server.
+    ''' </summary>
+    Public Function StartShell() As Shell.ShellForm
+        Dim shell As New Shell.ShellForm()
+        shell.Show()
+        Pump()
+        Return shell
+    End Function
+
+    ''' <summary>
+    ''' Opens a screen from the host's menu and returns its view.
+    ''' </summary>
+    Public Function OpenScreen(Of TView)(ByVal shell As Shell.ShellForm, ByVal screen As String) As TView
+        Assert.True(shell.OpenScreen(screen))
+        Pump()
+        Return CType(shell.OpenView, TView)
+    End Function
+
+    Public Sub Pump()
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+        Next
+    End Sub
+
+End Module
+
+''' <summary>
+''' Answers the message boxes the code under test shows, in order, by clicking the named button,
+''' and records each box's caption.
+''' </summary>
+Public Class Dialogs
+    Implements IDisposable
+
+    Private ReadOnly _answers As New Queue(Of String)
+    Private ReadOnly _captions As New List(Of String)
+    Private ReadOnly _timer As New Timer()
+
+    Public Sub New(ByVal ParamArray answers As String())
+        For Each answer As String In answers
+            Me._answers.Enqueue(answer)
+        Next
+        Me._timer.Interval = 50
+        AddHandler Me._timer.Tick, AddressOf Me.OnTick
+        Me._timer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' The captions of the boxes answered so far.
+    ''' </summary>
+    Public ReadOnly Property Captions() As List(Of String)
+        Get
+            Return Me._captions
+        End Get
+    End Property
+
+    Private Sub OnTick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim forms As New List(Of Form)
+        For Each form As Form In Application.OpenForms
+            forms.Add(form)
+        Next
+        For Each form As Form In forms
+            If form.GetType().FullName.EndsWith("MessageBoxForm") AndAlso Me._answers.Count > 0 Then
+                Dim answer As String = Me._answers.Dequeue()
+                Me._captions.Add(form.Text)
+                For Each control As Control In form.Controls
+                    If TypeOf control Is Button AndAlso control.Text.Replace("&", "") = answer Then
+                        CType(control, Button).PerformClick()
+                    End If
+                Next
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Me._timer.Stop()
+        Me._timer.Dispose()
+    End Sub
+
+End Class
