@@ -1,0 +1,150 @@
+' Growing Season Detail as the host opens it: browsing the seasons, adding one while this year's are
+' deactivated, and editing, deactivating, reactivating and saving this year's.
+Imports TALMEBEX.Infrastructure.Control
+Imports TALMEBEX.Services.SystemAdministration.BusinessObjects
+Imports TALMEBEX.SystemAdminCSProxyService
+Imports TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail
+
+Public Class GrowingSeasonDetailTests
+    Implements IDisposable
+
+    Private Shared ReadOnly ThisYear As Integer = DateTime.Today.Year
+
+    Private ReadOnly _shell As Shell.ShellForm = TestHost.StartShell()
+    Private ReadOnly _view As GrowingSeasonDetailView = TestHost.OpenScreen(Of GrowingSeasonDetailView)(Me._shell, "Growing Season Detail")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Me._shell.Dispose()
+    End Sub
+
+#Region " What the user does "
+
+    Friend Shared Function Button(ByVal parent As Control, ByVal text As String) As Button
+        For Each child As Control In parent.Controls
+            If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then
+                Return CType(child, Button)
+            End If
+            Dim found As Button = Button(child, text)
+            If found IsNot Nothing Then
+                Return found
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    Friend Shared Sub Click(ByVal view As Control, ByVal text As String)
+        Button(view, text).PerformClick()
+        TestHost.Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Types into a field and leaves it, which writes the text to the season.
+    ''' </summary>
+    Friend Shared Sub Type(ByVal view As GrowingSeasonDetailView, ByVal name As String, ByVal text As String)
+        Dim box As Control = view.Controls.Find(name, True)(0)
+        box.Focus()
+        box.Text = text
+        view.SetFocus()
+        TestHost.Pump()
+    End Sub
+
+    Friend Shared Function Server(ByVal shell As Shell.ShellForm) As FMGrowingSeason()
+        Return shell.RootWorkItem.Services.Get(Of ISystemAdminClinicService)(True).GetFMGrowingSeason("ZZ").FMGrowingSeasonList
+    End Function
+
+    Private Function Field(ByVal name As String) As Control
+        Return Me._view.Controls.Find(name, True)(0)
+    End Function
+
+    Private Sub Deactivate(ByVal value As Boolean)
+        CType(Me.Field("chkDeactivate"), CheckBox).Checked = value
+        TestHost.Pump()
+    End Sub
+
+    Private Function Shows(ByVal text As String) As Boolean
+        Return Me._view.Controls.OfType(Of Label)().Any(Function(label As Label) label.Text = text)
+    End Function
+
+#End Region
+
+    <Fact()>
+    Public Sub BrowsesTheSeasonsWithTheirModifiedDateAndUser()
+        Assert.Equal(New Date(ThisYear - 1, 6, 1), CType(Me.Field("dtSeasonStart"), WICDateTimePicker).Value.Date)
+        Assert.Equal("20000.00", Me.Field("txtBudgetAmount").Text)
+        Assert.True(Me.Shows("Sam Clerk"))
+        Assert.True(Me.Shows(New Date(ThisYear - 1, 3, 1).ToString("MM/dd/yyyy")))
+        Assert.False(Button(Me._view, "Edit").Enabled)
+
+        Click(Me._view, "Next >")
+        Assert.Equal(New Date(ThisYear, 10, 31), CType(Me.Field("dtSeasonEnd"), WICDateTimePicker).Value.Date)
+        Assert.Equal("25000.00", Me.Field("txtBudgetAmount").Text)
+        Assert.True(Me.Shows("Pat Tester"))
+        Assert.True(Button(Me._view, "Edit").Enabled)
+        Assert.False(Button(Me._view, "Next >").Enabled)
+
+        Click(Me._view, "< Previous")
+        Assert.Equal("20000.00", Me.Field("txtBudgetAmount").Text)
+    End Sub
+
+    <Fact()>
+    Public Sub AddsASeasonOnlyWhileThisYearsAreDeactivated()
+        Click(Me._view, "Next >")
+        Assert.False(Button(Me._view, "Add").Enabled)
+        Click(Me._view, "Edit")
+        Me.Deactivate(True)
+        Me._shell.SaveScreen()
+        Assert.Equal("D", Server(Me._shell)(1).Status)
+        Assert.True(Button(Me._view, "Add").Enabled)
+
+        Click(Me._view, "Add")
+        Using dialogs As New Dialogs("OK")
+            Me._shell.SaveScreen()
+            Assert.Equal(New String() {"Information"}, dialogs.Captions.ToArray())
+        End Using
+        Assert.Equal(5, Me._shell.Messages.Items.Count)
+        Assert.Contains("Season Starts is required.", Me._shell.Messages.Items.Cast(Of String)())
+        Assert.Equal(2, Server(Me._shell).Length)
+
+        CType(Me.Field("dtSeasonStart"), WICDateTimePicker).Value = New Date(ThisYear, 7, 1)
+        CType(Me.Field("dtSeasonEnd"), WICDateTimePicker).Value = New Date(ThisYear, 9, 30)
+        Type(Me._view, "txtNoofBooks", "8")
+        Type(Me._view, "txtNoofchecks", "4")
+        Type(Me._view, "txtPricepercheck", "6.5")
+        Type(Me._view, "txtBudgetAmount", "30000")
+        Type(Me._view, "txtredemptionRate", "75")
+        Type(Me._view, "txtRefusalRate", "5")
+        Assert.Empty(Me._shell.Messages.Items)
+        Me._shell.SaveScreen()
+
+        Dim added As FMGrowingSeason = Server(Me._shell)(2)
+        Assert.Equal(New Date(ThisYear, 7, 1), added.SeasonStartDt.Date)
+        Assert.Equal(New Date(ThisYear, 9, 30), added.SeasonEndDt.Date)
+        Assert.Equal(New Object() {8, 4, 6.5D, 30000D, 75D, 5D, "A"}, New Object() {added.BooksPerBoxNr, added.ChecksPerBookNr, added.PricePerCheckAmt, added.BudgetAmt, added.RedemptionPercent, added.DeclinePercent, added.Status})
+        Assert.Equal(added.ID, Me._view.CurrentBoundItem.ID)
+        Assert.False(Me._view.CurrentBoundItem.isNew)
+        Assert.True(Me.Shows("Pat Tester"))
+        Assert.False(Button(Me._view, "Add").Enabled)
+    End Sub
+
+    <Fact()>
+    Public Sub EditsDeactivatesAndReactivatesThisYearsSeason()
+        Click(Me._view, "Next >")
+        Click(Me._view, "Edit")
+        Type(Me._view, "txtNoofBooks", "12")
+        Me.Deactivate(True)
+        Assert.Equal("D", Me._view.CurrentBoundItem.Status)
+        Assert.True(CType(Me.Field("txtNoofBooks"), TextBox).ReadOnly)
+        Assert.True(CType(Me.Field("dtSeasonStart"), WICDateTimePicker).ReadOnly)
+        Me.Deactivate(False)
+        Assert.False(CType(Me.Field("txtNoofBooks"), TextBox).ReadOnly)
+        Me._shell.SaveScreen()
+
+        Dim saved As FMGrowingSeason = Server(Me._shell)(1)
+        Assert.Equal(12, saved.BooksPerBoxNr)
+        Assert.Equal("A", saved.Status)
+        Assert.Equal("12", Me.Field("txtNoofBooks").Text)
+        Assert.False(Me._view.CurrentBoundItem.isChanged)
+        Assert.True(CType(Me.Field("txtNoofBooks"), TextBox).ReadOnly)
+    End Sub
+
+End Class
