@@ -254,6 +254,9 @@ Partial Public Class EligibilityAssessmentView
     ''' It also clears the budget message left from the previous season.
     ''' </summary>
     Private Sub bsGrowingSeason_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles bsGrowingSeason.PositionChanged
+        ' Mono raises this once with Position -1 while a new DataSource is pushed to a non-empty
+        ' list (Current then throws); the move to the first row follows.
+        If bsGrowingSeason.Position < 0 AndAlso bsGrowingSeason.Count > 0 Then Exit Sub
         ChekcCurrentGrowingSeason()
         CalculateEstimatedAmount()
         BindCounties()
@@ -393,7 +396,6 @@ Partial Public Class EligibilityAssessmentView
 
         bsFMGrowingCounty.DataMember = "cFMGrowingSeasonCountyList"
 
-        grdchart.DataSource = _presenter.currActiveFmGrowingSeason()
         Dim FMGrowingSeasonCountLA As New ClientList(Of cFarmersMarketCount)
         Dim Fmcount As New FMCount
         Dim LAfmcount As New FMCountLA
@@ -1129,9 +1131,10 @@ Partial Public Class EligibilityAssessmentView
                     e.Graphics.DrawRectangle(System.Drawing.Pens.Black, _
                                                      New System.Drawing.Rectangle(_columnsDisplayedAt(currentcolumn), _
                                                                                   rowat, cellwidth, height))
+                    ' Mono's column InheritedStyle leaves out the grid's text colour, so it is read from the grid.
                     e.Graphics.DrawString(col.HeaderText, _
                                           New Font("Tahoma", 8, FontStyle.Bold), _
-                                                 New System.Drawing.SolidBrush(col.InheritedStyle.ForeColor), _
+                                                 New System.Drawing.SolidBrush(Me.grdFM.DefaultCellStyle.ForeColor), _
                                                  New System.Drawing.RectangleF(_columnsDisplayedAt(currentcolumn), _
                                                                                 rowat, cellwidth, height), _
                                                                                 oStringFormat)
@@ -1265,9 +1268,10 @@ Partial Public Class EligibilityAssessmentView
                     e.Graphics.DrawRectangle(System.Drawing.Pens.Black, _
                                                      New System.Drawing.Rectangle(_columnsDisplayedAt(currentcolumnf), _
                                                                                   rowatf, CInt(_laColumnsWidth(currentcolumnf)), heightf))
+                    ' Mono's column InheritedStyle leaves out the grid's text colour, so it is read from the grid.
                     e.Graphics.DrawString(col.HeaderText, _
                                           New Font("Tahoma", 8, FontStyle.Bold), _
-                                                 New System.Drawing.SolidBrush(col.InheritedStyle.ForeColor), _
+                                                 New System.Drawing.SolidBrush(Me.grdFMLACount.DefaultCellStyle.ForeColor), _
                                                  New System.Drawing.RectangleF(_columnsDisplayedAt(currentcolumnf), _
                                                                                 rowatf, CSng(_laColumnsWidth(currentcolumnf)), heightf), _
                                                 oStringFormatf)

@@ -474,6 +474,7 @@ Public Class EligibilityAssessmentViewPresenter
             For Each agency As cFMAgencyGrowingSeasonHeader In growingseason.cFMAgencyGrowingSeasonHeaderList
                 If Not agencyTotals.Contains(agency.LA_ID) Then
                     growingseason.cFMAgencyGrowingSeasonHeaderList.Remove(agency)
+                    growingseason.cFMAgencyGrowingSeasonHeaderDeletedList.Add(agency)
                     completed = False
                     Exit For
                 End If

@@ -95,7 +95,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
 
         bsFMGrowingCounty.DataSource = _presenter.currActiveFmGrowingSeason
         bsFMGrowingCounty.DataMember = "cFMGrowingSeasonCountyList"
-        grdchart.DataSource = _presenter.currActiveFmGrowingSeason
 
         Dim LAList As New ClientList(Of cFarmersMarketCount)
         Dim newFmCount As New FMCount
@@ -148,6 +147,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 If fmClinicList.Count > 0 Then
                     Dim Laname As String = CType(CType(fmClinicList.Item(0), cFarmersMarketCount).FFLocalAgencyID, String)
                     laIDfound = False
+                    laID = New ArrayList
                     For Each item As cFarmersMarketCount In fmClinicList
                         If Laname = item.FFLocalAgencyID Then
                             If Not laIDfound Then
@@ -182,6 +182,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         If fmLaClinicList.Count > 0 Then
                             Dim clinid As String = CType(fmLaClinicList.Item(0).FFClinicID, String)
                             clinicIDfound = False
+                            clinicid = New ArrayList
 
                             For Each item As cFarmersMarketCount In fmLaClinicList
                                 If clinid = item.FFClinicID Then
@@ -410,18 +411,22 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                     cl = cl + CInt(fmm.Child12to17)
                 Next
                 newfmcount.Child12to17 = cl
+                cl = 0
                 For Each fmm As FMCount In newfmll
                     cl = cl + CInt(fmm.Child18to23)
                 Next
                 newfmcount.Child18to23 = cl
+                cl = 0
                 For Each fmm As FMCount In newfmll
                     cl = cl + CInt(fmm.Child24to35)
                 Next
                 newfmcount.Child24to35 = cl
+                cl = 0
                 For Each fmm As FMCount In newfmll
                     cl = cl + CInt(fmm.Child36to47)
                 Next
                 newfmcount.Child36to47 = cl
+                cl = 0
                 For Each fmm As FMCount In newfmll
                     cl = cl + CInt(fmm.Child48to60)
                 Next
@@ -491,18 +496,22 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 clinictotal = clinictotal + CInt(fm.Child12to17)
             Next
             newFmCount.Child12to17 = clinictotal
+            clinictotal = 0
             For Each fm As FMCount In fmcountlist
                 clinictotal = clinictotal + CInt(fm.Child18to23)
             Next
             newFmCount.Child18to23 = clinictotal
+            clinictotal = 0
             For Each fm As FMCount In fmcountlist
                 clinictotal = clinictotal + CInt(fm.Child24to35)
             Next
             newFmCount.Child24to35 = clinictotal
+            clinictotal = 0
             For Each fm As FMCount In fmcountlist
                 clinictotal = clinictotal + CInt(fm.Child36to47)
             Next
             newFmCount.Child36to47 = clinictotal
+            clinictotal = 0
             For Each fm As FMCount In fmcountlist
                 clinictotal = clinictotal + CInt(fm.Child48to60)
             Next
@@ -763,9 +772,10 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
 
                                     e.Graphics.FillRectangle(New SolidBrush(Drawing.Color.White), New Rectangle(SStrCol.Item(nIndex), yT, CInt(SnCol.Item(nIndex)), iVal))
                                     e.Graphics.DrawRectangle(Pens.Black, New Rectangle(SStrCol.Item(nIndex), yT, CInt(SnCol.Item(nIndex)), iVal))
+                                    ' Mono's column InheritedStyle leaves out the grid's text colour, so it is read from the grid.
                                     e.Graphics.DrawString(oColumn.HeaderText, _
                                         New Font("Tahoma", 8, FontStyle.Bold), _
-                                        New SolidBrush(oColumn.InheritedStyle.ForeColor), _
+                                        New SolidBrush(grdFM.DefaultCellStyle.ForeColor), _
                                         New RectangleF(CSng(SStrCol.Item(nIndex)), yT, CSng(SnCol.Item(nIndex)), iVal), oStringFormat)
 
                                     nIndex += 1
@@ -872,8 +882,9 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                             ' 900 grid width, this gives 290 - 20 = 270.
                             Dim oWidth As Int16 = Math.Floor(oColumn.Width / nTotalWidth * nTotalWidth * (e.MarginBounds.Width / nTotalWidth)) - Convert.ToDouble(Pointsize)
                             ftot += oWidth
+                            ' Mono's column InheritedStyle leaves out the grid's font, so it is read from the grid.
                             Dim headerHeight As Single = e.Graphics.MeasureString(oColumn.HeaderText, _
-                                oColumn.InheritedStyle.Font, _
+                                grdFMLACount.DefaultCellStyle.Font, _
                                 CInt(oWidth)).Height + 11
                             nHeaderHeight = headerHeight
                             SStrColLA.Add(xfT)
@@ -927,9 +938,10 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                                     End If
                                     e.Graphics.FillRectangle(New SolidBrush(Drawing.Color.White), New Rectangle(SStrColLA.Item(nIndex), yfT, CInt(SnColLA.Item(nIndex)), nHeaderHeight))
                                     e.Graphics.DrawRectangle(Pens.Black, New Rectangle(SStrColLA.Item(nIndex), yfT, CInt(SnColLA.Item(nIndex)), nHeaderHeight))
+                                    ' Mono's column InheritedStyle leaves out the grid's text colour, so it is read from the grid.
                                     e.Graphics.DrawString(oColumn.HeaderText, _
                                         New Font("Tahoma", 8, FontStyle.Bold), _
-                                        New SolidBrush(oColumn.InheritedStyle.ForeColor), _
+                                        New SolidBrush(grdFMLACount.DefaultCellStyle.ForeColor), _
                                         New RectangleF(CSng(SStrColLA.Item(nIndex)), yfT, CSng(SnColLA.Item(nIndex)), nHeaderHeight), oStringFormatf)
                                     nIndex += 1
                                 End If

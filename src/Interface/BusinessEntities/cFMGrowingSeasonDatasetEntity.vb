@@ -97,23 +97,15 @@ Namespace [Interface].BusinessEntities
         End Function
 
         ''' <summary>
-        ''' Removes the items matching the test. Like ClientList.SortList, the list then raises one
-        ''' Reset instead of an event per removed item, and only when something was removed.
+        ''' Removes the items matching the test, each with its own ItemDeleted, so a bound position
+        ''' moves with it (Mono's binding reads the old position after a Reset and throws).
         ''' </summary>
         Private Shared Sub RemoveWhere(Of T)(ByVal list As ClientList(Of T), ByVal test As Func(Of T, Boolean))
-            Dim raise As Boolean = list.RaiseListChangedEvents
-            Dim removed As Boolean = False
-            list.RaiseListChangedEvents = False
             For index As Integer = list.Count - 1 To 0 Step -1
                 If test(list(index)) Then
                     list.RemoveAt(index)
-                    removed = True
                 End If
             Next
-            list.RaiseListChangedEvents = raise
-            If removed Then
-                list.ResetBindings()
-            End If
         End Sub
 
 #End Region

@@ -22,6 +22,8 @@ Namespace TALMEBEX.Infrastructure.Control
         Public Sub New(ByVal propertyName As String, ByVal dataSource As Object, ByVal dataMember As String, ByVal formattingEnabled As Boolean, _
                        ByVal updateMode As DataSourceUpdateMode, ByVal nullValue As Object, ByVal formatString As String)
             MyBase.New(propertyName, dataSource, dataMember, formattingEnabled, updateMode, nullValue, formatString)
+            ' Mono's Binding constructors drop formattingEnabled, which leaves the format string unused.
+            Me.FormattingEnabled = formattingEnabled
         End Sub
 
 #End Region
