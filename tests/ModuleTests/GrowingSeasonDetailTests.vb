@@ -70,20 +70,20 @@ Public Class GrowingSeasonDetailTests
     <Fact()>
     Public Sub BrowsesTheSeasonsWithTheirModifiedDateAndUser()
         Assert.Equal(New Date(ThisYear - 1, 6, 1), CType(Me.Field("dtSeasonStart"), WICDateTimePicker).Value.Date)
-        Assert.Equal("20000.00", Me.Field("txtBudgetAmount").Text)
+        Assert.Equal("$20,000.00", Me.Field("txtBudgetAmount").Text)
         Assert.True(Me.Shows("Sam Clerk"))
         Assert.True(Me.Shows(New Date(ThisYear - 1, 3, 1).ToString("MM/dd/yyyy")))
         Assert.False(Button(Me._view, "Edit").Enabled)
 
         Click(Me._view, "Next >")
         Assert.Equal(New Date(ThisYear, 10, 31), CType(Me.Field("dtSeasonEnd"), WICDateTimePicker).Value.Date)
-        Assert.Equal("25000.00", Me.Field("txtBudgetAmount").Text)
+        Assert.Equal("$25,000.00", Me.Field("txtBudgetAmount").Text)
         Assert.True(Me.Shows("Pat Tester"))
         Assert.True(Button(Me._view, "Edit").Enabled)
         Assert.False(Button(Me._view, "Next >").Enabled)
 
         Click(Me._view, "< Previous")
-        Assert.Equal("20000.00", Me.Field("txtBudgetAmount").Text)
+        Assert.Equal("$20,000.00", Me.Field("txtBudgetAmount").Text)
     End Sub
 
     <Fact()>
