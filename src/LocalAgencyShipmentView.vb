@@ -222,9 +222,12 @@ Public Class LocalAgencyShipmentView
         Me.cboLocalAgency.DisplayMember = "LaName"
         Me.cboLocalAgency.ValueMember = "LaId"
         Me.cboLocalAgency.DataSource = Me.bsFmGrowingSeasonHeader
-        Me.CboType.DisplayMember = "LongDc"
-        Me.CboType.ValueMember = "AssignedCd"
-        Me.CboType.DataSource = _presenter.GetShipmentTypes.cCodeList
+        ' Mono's combo cells neither turn the shown text back into the value nor show the cell's
+        ' value when they list a DataSource, so the Type column lists the codes themselves.
+        Me.CboType.Items.Clear()
+        For Each code As TALMEBEX.CodeController.Interface.BusinessEntities.cCodeItem In _presenter.GetShipmentTypes.cCodeList
+            Me.CboType.Items.Add(code.AssignedCd)
+        Next
     End Sub
 
     Private Sub ILocalAgencyShipmentView_PrepareToClose() Implements ILocalAgencyShipmentView.PrepareToClose
@@ -258,7 +261,7 @@ Public Class LocalAgencyShipmentView
         Get
             ' Returns Nothing once the source has been released or has no current item.
             CurrentBoundItem = Nothing
-            If Not Me.bsGrowingSeason Is Nothing AndAlso _
+            If Not Me.bsGrowingSeason Is Nothing AndAlso Me.bsGrowingSeason.Position >= 0 AndAlso _
                      Not Me.bsGrowingSeason.Current Is Nothing Then
                 CurrentBoundItem = CType(Me.bsGrowingSeason.Current, cFMGrowingSeason)
             End If
@@ -268,7 +271,7 @@ Public Class LocalAgencyShipmentView
     Public ReadOnly Property CurrentBoundHeaderItem() As TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMAgencyGrowingSeasonHeader
         Get
             CurrentBoundHeaderItem = Nothing
-            If Not Me.bsFmGrowingSeasonHeader Is Nothing AndAlso _
+            If Not Me.bsFmGrowingSeasonHeader Is Nothing AndAlso Me.bsFmGrowingSeasonHeader.Position >= 0 AndAlso _
                      Not Me.bsFmGrowingSeasonHeader.Current Is Nothing Then
                 CurrentBoundHeaderItem = CType(Me.bsFmGrowingSeasonHeader.Current, cFMAgencyGrowingSeasonHeader)
             End If
@@ -400,7 +403,8 @@ Public Class LocalAgencyShipmentView
         End If
 
         If Me.grdShipment.RowValid Then
-            Me.bsFmGrowingSeasonDetail.AddNew()
+            ' Mono's AddNew leaves the position where it was, so the new row is made current here.
+            Me.bsFmGrowingSeasonDetail.Position = Me.bsFmGrowingSeasonDetail.IndexOf(Me.bsFmGrowingSeasonDetail.AddNew())
             ' Puts the new row on column 0 (Record Date) and opens it for editing.
             Me.grdShipment.CurrentCell = Me.grdShipment.Item(0, Me.grdShipment.CurrentCell.RowIndex)
             Me.grdShipment.BeginEdit(True)

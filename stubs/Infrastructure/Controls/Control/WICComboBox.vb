@@ -26,6 +26,21 @@ Namespace TALMEBEX.Infrastructure.Control
 
 #End Region
 
+#Region " Methods "
+
+        ''' <summary>
+        ''' Mono's combo box selects nothing when its bound list is replaced (unless the list holds one
+        ''' item), so the source's current item is selected again.
+        ''' </summary>
+        Protected Overrides Sub SetItemsCore(ByVal value As IList)
+            MyBase.SetItemsCore(value)
+            If Me.DataManager IsNot Nothing AndAlso Me.DataManager.Position < Me.Items.Count Then
+                Me.SelectedIndex = Me.DataManager.Position
+            End If
+        End Sub
+
+#End Region
+
     End Class
 
 End Namespace

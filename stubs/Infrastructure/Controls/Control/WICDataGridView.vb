@@ -19,6 +19,7 @@ Namespace TALMEBEX.Infrastructure.Control
         Private _rowValid As Boolean = True
         Private _canAdd As Boolean = True
         Private _canDelete As Boolean = True
+        Private _cellEntered As Boolean
 
 #End Region
 
@@ -106,9 +107,28 @@ Namespace TALMEBEX.Infrastructure.Control
             End If
         End Sub
 
+        ''' <summary>
+        ''' Mono's grid in EditOnEnter mode opens the editor of every cell made current, also while
+        ''' another control has the focus (a bound list trimmed or replaced on saving); like the host's
+        ''' grid, it then opens one only while it has the focus. A screen's own BeginEdit still opens it.
+        ''' </summary>
+        Public Overrides Function BeginEdit(ByVal selectAll As Boolean) As Boolean
+            Dim entered As Boolean = Me._cellEntered
+            Me._cellEntered = False
+            If entered AndAlso Me.EditMode = DataGridViewEditMode.EditOnEnter AndAlso Not Me.ContainsFocus Then
+                Return False
+            End If
+            Return MyBase.BeginEdit(selectAll)
+        End Function
+
 #End Region
 
 #Region " Events "
+
+        Protected Overrides Sub OnCurrentCellChanged(ByVal e As System.EventArgs)
+            MyBase.OnCurrentCellChanged(e)
+            Me._cellEntered = True
+        End Sub
 
         Protected Overrides Sub OnReadOnlyChanged(ByVal e As System.EventArgs)
             MyBase.OnReadOnlyChanged(e)
@@ -134,6 +154,39 @@ Namespace TALMEBEX.Infrastructure.Control
             Me._rowEditing = -1
             MyBase.OnDataBindingComplete(e)
             Me.UpdateRowButtons()
+        End Sub
+
+        ''' <summary>
+        ''' Mono's grid matches its columns to the list's properties only when its own source is set,
+        ''' and when a parent source moves and the bound source's list is replaced, it moves to the old
+        ''' row position, which fails past the end of a shorter list. So the columns still unbound are
+        ''' bound when the bound source gets its data (the screens chain the sources in BindData), and
+        ''' the first row is made current before a parent source (or its parent) moves.
+        ''' </summary>
+        Protected Overrides Sub OnDataSourceChanged(ByVal e As System.EventArgs)
+            MyBase.OnDataSourceChanged(e)
+            If TypeOf Me.DataSource Is BindingSource Then
+                AddHandler CType(Me.DataSource, BindingSource).DataSourceChanged, AddressOf Me.OnBoundSourceChanged
+            End If
+        End Sub
+
+        Private Sub OnBoundSourceChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+            Dim aParent As BindingSource = TryCast(CType(sender, BindingSource).DataSource, BindingSource)
+            While aParent IsNot Nothing
+                RemoveHandler aParent.CurrentChanged, AddressOf Me.OnParentSourceCurrentChanged
+                AddHandler aParent.CurrentChanged, AddressOf Me.OnParentSourceCurrentChanged
+                aParent = TryCast(aParent.DataSource, BindingSource)
+            End While
+            For Each aColumn As DataGridViewColumn In Me.Columns
+                If aColumn.DataPropertyName <> String.Empty AndAlso Not aColumn.IsDataBound Then
+                    Me.OnBindingContextChanged(e)
+                    Exit For
+                End If
+            Next
+        End Sub
+
+        Private Sub OnParentSourceCurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+            CType(Me.DataSource, BindingSource).Position = 0
         End Sub
 
 #End Region
