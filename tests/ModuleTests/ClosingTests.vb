@@ -1,5 +1,5 @@
 ' Leaving Growing Season Detail with unsaved edits: Close asks to save, picking a screen from the
-' menu hands the edits to the next screen, and leaving the host stays put when the screen says no.
+' menu hands the edits to the next screen (Eligibility Assessment), and leaving the host stays put when the screen says no.
 Imports TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail
 
 Public Class ClosingTests
@@ -28,11 +28,9 @@ Public Class ClosingTests
 
     <Fact()>
     Public Sub CloseAsksToSaveAndPickingAScreenKeepsTheEdits()
-        Dim first As GrowingSeasonDetailView = Me.EditBooks("12")
-        Dim picked As GrowingSeasonDetailView = TestHost.OpenScreen(Of GrowingSeasonDetailView)(Me._shell, "Growing Season Detail")
-        Assert.NotSame(first, picked)
+        Me.EditBooks("12")
+        Dim picked As EligibilityAssessmentView = TestHost.OpenScreen(Of EligibilityAssessmentView)(Me._shell, "Eligibility Assessment")
         Assert.Equal(12, picked.CurrentBoundItem.BooksPerBoxNr)
-        Assert.Equal("12", picked.Controls.Find("txtNoofBooks", True)(0).Text)
 
         Using dialogs As New Dialogs("Cancel")
             Assert.False(Me._shell.CloseScreen())
