@@ -100,21 +100,6 @@ Namespace [Interface].BusinessEntities
 
 #End Region
 
-#Region " Helpers "
-
-        ''' <summary>
-        ''' Stores a value the grid edits and, when it differs from the stored one, raises
-        ''' PropertyChanged, so the bound list reports the edit as ItemChanged.
-        ''' </summary>
-        Private Sub SetBoundValue(Of T)(ByRef field As T, ByVal value As T, ByVal propertyName As String)
-            If Not Object.Equals(field, value) Then
-                field = value
-                Me.OnPropertyChanged(propertyName)
-            End If
-        End Sub
-
-#End Region
-
     End Class
 
 End Namespace

@@ -104,10 +104,14 @@ Namespace TALMEBEX.Infrastructure.Interface.BusinessEntities
 #End Region
 
         ''' <summary>
-        ''' Entities call this from the setters the screens bind to, so a bound list reports the change.
+        ''' Entities store the values the screens edit through binding with this: a value that
+        ''' differs from the stored one raises PropertyChanged, so a bound list reports the change.
         ''' </summary>
-        Protected Sub OnPropertyChanged(ByVal propertyName As String)
-            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+        Protected Sub SetBoundValue(Of T)(ByRef field As T, ByVal value As T, ByVal propertyName As String)
+            If Not Object.Equals(field, value) Then
+                field = value
+                RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
+            End If
         End Sub
 
     End Class
