@@ -51,12 +51,12 @@ Public Class AssessmentReportTests
     <Fact()>
     Public Sub PrintAssessmentSavesThePendingCountiesAndPrintsTheirTotals()
         Dim view As EligibilityAssessmentView = TestHost.OpenScreen(Of EligibilityAssessmentView)(Me._shell, "Eligibility Assessment")
-        EligibilityAssessmentTests.ButtonNamed(view, "Next >").PerformClick()
-        EligibilityAssessmentTests.ButtonNamed(view, "&Edit").PerformClick()
+        TestHost.Button(view, "Next >").PerformClick()
+        TestHost.Button(view, "Edit").PerformClick()
         ' Elkhorn (county 5) is dropped; Pregnant, Breastfeeding and the children 24-60 months stay.
-        EligibilityAssessmentTests.Find(Of CheckedListBox)(view, "chkCounties").SetItemChecked(4, False)
+        TestHost.Find(Of CheckedListBox)(view, "chkCounties").SetItemChecked(4, False)
         Using dialogs As New Dialogs("Yes")
-            EligibilityAssessmentTests.Find(Of Button)(view, "btnPrintAssessment").PerformClick()
+            TestHost.Find(Of Button)(view, "btnPrintAssessment").PerformClick()
             Assert.Equal(New String() {"Save Confirmation"}, dialogs.Captions)
         End Using
         Dim server As ISystemAdminClinicService = Me._shell.RootWorkItem.Services.Get(Of ISystemAdminClinicService)(True)
@@ -78,7 +78,7 @@ Public Class AssessmentReportTests
     <Fact()>
     Public Sub TheFMAssessmentTopicOpensTheReportThatPrintsTheSeasonsTotals()
         Dim view As EligibilityAssessmentView = TestHost.OpenScreen(Of EligibilityAssessmentView)(Me._shell, "Eligibility Assessment")
-        EligibilityAssessmentTests.ButtonNamed(view, "Next >").PerformClick()
+        TestHost.Button(view, "Next >").PerformClick()
         ' As EligibilityAssessmentViewPresenter.PrintFMAssessment raises it, with the season shown.
         Me._shell.RootWorkItem.EventTopics("FMAssessment").Fire(view, New EventArgs(Of cFMGrowingSeason)(view.CurrentBoundItem), Nothing, PublicationScope.Global)
         TestHost.Pump()

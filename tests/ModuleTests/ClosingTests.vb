@@ -16,8 +16,8 @@ Public Class ClosingTests
     ''' </summary>
     Private Function EditBooks(ByVal books As String) As GrowingSeasonDetailView
         Dim view As GrowingSeasonDetailView = TestHost.OpenScreen(Of GrowingSeasonDetailView)(Me._shell, "Growing Season Detail")
-        GrowingSeasonDetailTests.Click(view, "Next >")
-        GrowingSeasonDetailTests.Click(view, "Edit")
+        TestHost.Click(view, "Next >")
+        TestHost.Click(view, "Edit")
         GrowingSeasonDetailTests.Type(view, "txtNoofBooks", books)
         Return view
     End Function

@@ -33,29 +33,9 @@ Public Class EligibilityAssessmentTests
         Next
         Me._server.SaveFMGrowingSeason(data, "ZZ")
         Dim view As EligibilityAssessmentView = TestHost.OpenScreen(Of EligibilityAssessmentView)(Me._shell, "Eligibility Assessment")
-        ButtonNamed(view, "Next >").PerformClick()
-        ButtonNamed(view, "&Edit").PerformClick()
+        TestHost.Button(view, "Next >").PerformClick()
+        TestHost.Button(view, "Edit").PerformClick()
         Return view
-    End Function
-
-    Friend Shared Function Find(Of T As Control)(ByVal view As Control, ByVal name As String) As T
-        Return CType(view.Controls.Find(name, True)(0), T)
-    End Function
-
-    ''' <summary>
-    ''' A button inside the view (the navigator's too) by its text.
-    ''' </summary>
-    Friend Shared Function ButtonNamed(ByVal parent As Control, ByVal text As String) As Button
-        For Each child As Control In parent.Controls
-            If TypeOf child Is Button AndAlso child.Text = text Then
-                Return CType(child, Button)
-            End If
-            Dim found As Button = ButtonNamed(child, text)
-            If found IsNot Nothing Then
-                Return found
-            End If
-        Next
-        Return Nothing
     End Function
 
     ''' <summary>
@@ -63,10 +43,10 @@ Public Class EligibilityAssessmentTests
     ''' the value when the focus moves on.
     ''' </summary>
     Private Shared Sub Tick(ByVal view As Control, ByVal name As String, ByVal value As Boolean)
-        Dim box As CheckBox = Find(Of CheckBox)(view, name)
+        Dim box As CheckBox = TestHost.Find(Of CheckBox)(view, name)
         box.Select()
         box.Checked = value
-        Find(Of Control)(view, "chkCounties").Select()
+        TestHost.Find(Of Control)(view, "chkCounties").Select()
         TestHost.Pump()
     End Sub
 
@@ -76,12 +56,12 @@ Public Class EligibilityAssessmentTests
         For Each name As String In New String() {"chkPregnant", "chkBfeeding", "chkChild24to35", "chkChild36to47", "chkChild48to60"}
             Tick(view, name, False)
         Next
-        Dim counties As CheckedListBox = Find(Of CheckedListBox)(view, "chkCounties")
+        Dim counties As CheckedListBox = TestHost.Find(Of CheckedListBox)(view, "chkCounties")
         For i As Integer = 0 To counties.Items.Count - 1
             counties.SetItemChecked(i, False)
         Next
         Assert.Equal(New Object() {"At least one Participant Category must be selected.", "At least one County must be selected for the growing season."}, Me._shell.Messages.Items.Cast(Of Object)().ToArray())
-        Dim assess As Button = Find(Of Button)(view, "btnAssessEligibility")
+        Dim assess As Button = TestHost.Find(Of Button)(view, "btnAssessEligibility")
         Assert.False(assess.Enabled)
 
         ' Pregnant in Cedar (15 + 7) and Dunmore (9 + 11), all at Cedar River WIC:
@@ -90,9 +70,9 @@ Public Class EligibilityAssessmentTests
         counties.SetItemChecked(2, True)
         counties.SetItemChecked(3, True)
         assess.PerformClick()
-        Assert.Equal("42", Find(Of Label)(view, "lblNoOfParticipants").Text)
-        Assert.Equal("$756.00", Find(Of Label)(view, "lblEstimatedAmount").Text)
-        Assert.Equal("Estimated Amount Exceeds Your Budget Amount", Find(Of Label)(view, "lblMessage").Text)
+        Assert.Equal("42", TestHost.Find(Of Label)(view, "lblNoOfParticipants").Text)
+        Assert.Equal("$756.00", TestHost.Find(Of Label)(view, "lblEstimatedAmount").Text)
+        Assert.Equal("Estimated Amount Exceeds Your Budget Amount", TestHost.Find(Of Label)(view, "lblMessage").Text)
 
         Me._shell.SaveScreen()
         Dim saved As FMGrowingSeason = Me.StoredSeason()
@@ -109,12 +89,12 @@ Public Class EligibilityAssessmentTests
     <Fact()>
     Public Sub AssigningParticipantsSetsTheProcessDateAndReportsIt()
         Dim view As EligibilityAssessmentView = Me.EditThisYearsSeason(25000D)
-        Find(Of Button)(view, "btnAssessEligibility").PerformClick()
-        Assert.Equal("321", Find(Of Label)(view, "lblNoOfParticipants").Text)
-        Assert.Equal("Estimated Amount is Within Your Budget Amount", Find(Of Label)(view, "lblMessage").Text)
+        TestHost.Find(Of Button)(view, "btnAssessEligibility").PerformClick()
+        Assert.Equal("321", TestHost.Find(Of Label)(view, "lblNoOfParticipants").Text)
+        Assert.Equal("Estimated Amount is Within Your Budget Amount", TestHost.Find(Of Label)(view, "lblMessage").Text)
 
-        Find(Of Button)(view, "btnAssignParticipant").PerformClick()
-        Assert.Equal(DateTime.Today.ToShortDateString(), Find(Of Label)(view, "lblProcessDate").Text)
+        TestHost.Find(Of Button)(view, "btnAssignParticipant").PerformClick()
+        Assert.Equal(DateTime.Today.ToShortDateString(), TestHost.Find(Of Label)(view, "lblProcessDate").Text)
         Assert.Equal("Assign Participant Eligibility has been completed.", Assert.Single(Me._shell.Messages.Items.Cast(Of Object)()))
         Me._shell.SaveScreen()
         Assert.True(Me.StoredSeason().ProcessIn)

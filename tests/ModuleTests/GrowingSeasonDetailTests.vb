@@ -19,24 +19,6 @@ Public Class GrowingSeasonDetailTests
 
 #Region " What the user does "
 
-    Friend Shared Function Button(ByVal parent As Control, ByVal text As String) As Button
-        For Each child As Control In parent.Controls
-            If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then
-                Return CType(child, Button)
-            End If
-            Dim found As Button = Button(child, text)
-            If found IsNot Nothing Then
-                Return found
-            End If
-        Next
-        Return Nothing
-    End Function
-
-    Friend Shared Sub Click(ByVal view As Control, ByVal text As String)
-        Button(view, text).PerformClick()
-        TestHost.Pump()
-    End Sub
-
     ''' <summary>
     ''' Types into a field and leaves it, which writes the text to the season.
     ''' </summary>
@@ -73,30 +55,30 @@ Public Class GrowingSeasonDetailTests
         Assert.Equal("$20,000.00", Me.Field("txtBudgetAmount").Text)
         Assert.True(Me.Shows("Sam Clerk"))
         Assert.True(Me.Shows(New Date(ThisYear - 1, 3, 1).ToString("MM/dd/yyyy")))
-        Assert.False(Button(Me._view, "Edit").Enabled)
+        Assert.False(TestHost.Button(Me._view, "Edit").Enabled)
 
-        Click(Me._view, "Next >")
+        TestHost.Click(Me._view, "Next >")
         Assert.Equal(New Date(ThisYear, 10, 31), CType(Me.Field("dtSeasonEnd"), WICDateTimePicker).Value.Date)
         Assert.Equal("$25,000.00", Me.Field("txtBudgetAmount").Text)
         Assert.True(Me.Shows("Pat Tester"))
-        Assert.True(Button(Me._view, "Edit").Enabled)
-        Assert.False(Button(Me._view, "Next >").Enabled)
+        Assert.True(TestHost.Button(Me._view, "Edit").Enabled)
+        Assert.False(TestHost.Button(Me._view, "Next >").Enabled)
 
-        Click(Me._view, "< Previous")
+        TestHost.Click(Me._view, "< Previous")
         Assert.Equal("$20,000.00", Me.Field("txtBudgetAmount").Text)
     End Sub
 
     <Fact()>
     Public Sub AddsASeasonOnlyWhileThisYearsAreDeactivated()
-        Click(Me._view, "Next >")
-        Assert.False(Button(Me._view, "Add").Enabled)
-        Click(Me._view, "Edit")
+        TestHost.Click(Me._view, "Next >")
+        Assert.False(TestHost.Button(Me._view, "Add").Enabled)
+        TestHost.Click(Me._view, "Edit")
         Me.Deactivate(True)
         Me._shell.SaveScreen()
         Assert.Equal("D", Server(Me._shell)(1).Status)
-        Assert.True(Button(Me._view, "Add").Enabled)
+        Assert.True(TestHost.Button(Me._view, "Add").Enabled)
 
-        Click(Me._view, "Add")
+        TestHost.Click(Me._view, "Add")
         Using dialogs As New Dialogs("OK")
             Me._shell.SaveScreen()
             Assert.Equal(New String() {"Information"}, dialogs.Captions.ToArray())
@@ -123,13 +105,13 @@ Public Class GrowingSeasonDetailTests
         Assert.Equal(added.ID, Me._view.CurrentBoundItem.ID)
         Assert.False(Me._view.CurrentBoundItem.isNew)
         Assert.True(Me.Shows("Pat Tester"))
-        Assert.False(Button(Me._view, "Add").Enabled)
+        Assert.False(TestHost.Button(Me._view, "Add").Enabled)
     End Sub
 
     <Fact()>
     Public Sub EditsDeactivatesAndReactivatesThisYearsSeason()
-        Click(Me._view, "Next >")
-        Click(Me._view, "Edit")
+        TestHost.Click(Me._view, "Next >")
+        TestHost.Click(Me._view, "Edit")
         Type(Me._view, "txtNoofBooks", "12")
         Me.Deactivate(True)
         Assert.Equal("D", Me._view.CurrentBoundItem.Status)

@@ -21,14 +21,14 @@ Public Class LocalAgencyShipmentTests
     ''' </summary>
     Private Sub Open(Optional ByVal agency As String = Nothing)
         Me._view = TestHost.OpenScreen(Of LocalAgencyShipmentView)(Me._shell, "Local Agency Shipments")
-        Me.Click("Next >")
+        TestHost.Click(Me._view, "Next >")
         If agency IsNot Nothing Then
             Me.Pick(agency)
         End If
     End Sub
 
     Private Sub Pick(ByVal agency As String)
-        Dim combo As ComboBox = CType(Me.Find("cboLocalAgency"), ComboBox)
+        Dim combo As ComboBox = TestHost.Find(Of ComboBox)(Me._view, "cboLocalAgency")
         combo.Focus()
         combo.SelectedIndex = combo.FindStringExact(agency)
         TestHost.Pump()
@@ -39,32 +39,11 @@ Public Class LocalAgencyShipmentTests
         Me.Open(agency)
     End Sub
 
-    Private Function Find(ByVal name As String) As Control
-        Return Me._view.Controls.Find(name, True)(0)
-    End Function
-
     Private ReadOnly Property Grid() As DataGridView
         Get
-            Return CType(Me.Find("grdShipment"), DataGridView)
+            Return TestHost.Find(Of DataGridView)(Me._view, "grdShipment")
         End Get
     End Property
-
-    Private Sub Click(ByVal text As String)
-        Dim controls As New Queue(Of Control)({Me._view})
-        While controls.Count > 0
-            Dim control As Control = controls.Dequeue()
-            If TypeOf control Is Button AndAlso control.Text.Replace("&", "") = text Then
-                Assert.True(control.Enabled, text)
-                CType(control, Button).PerformClick()
-                TestHost.Pump()
-                Return
-            End If
-            For Each child As Control In control.Controls
-                controls.Enqueue(child)
-            Next
-        End While
-        Assert.Fail(text)
-    End Sub
 
     ''' <summary>
     ''' Clicks into the row's cells from the first, types each value given (or picks it from the Type
@@ -86,7 +65,7 @@ Public Class LocalAgencyShipmentTests
     End Sub
 
     Private Sub AddRow(ByVal ParamArray values As String())
-        Me.Click("Add Row")
+        TestHost.Click(Me._view, "Add Row")
         Me.Type(Me.Grid.CurrentCell.RowIndex, values)
     End Sub
 
@@ -114,26 +93,26 @@ Public Class LocalAgencyShipmentTests
     <Fact()>
     Public Sub AddedRowIsSavedWithItsEndCouponAndCountsAsShipped()
         Me.Open("02 - Cedar River WIC")
-        Assert.Equal("[10 Boxes and 2 Books]", Me.Find("lblEstimatedMsg").Text)
-        Assert.Equal("52", Me.Find("lblShippedValue").Text)
-        Me.Click("Edit")
+        Assert.Equal("[10 Boxes and 2 Books]", TestHost.Find(Of Control)(Me._view, "lblEstimatedMsg").Text)
+        Assert.Equal("52", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
+        TestHost.Click(Me._view, "Edit")
         Me.AddRow("06/15/" & Year, "2", "BOOK", "5001")
         Assert.Empty(Me.Messages())
-        Assert.Equal("[5 Boxes and 4 Books]", Me.Find("lblShippedMsg").Text)
+        Assert.Equal("[5 Boxes and 4 Books]", TestHost.Find(Of Control)(Me._view, "lblShippedMsg").Text)
 
         Me._shell.SaveScreen()
         TestHost.Pump()
-        Assert.Equal("54", Me.Find("lblShippedValue").Text)
+        Assert.Equal("54", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
         Me.Reopen("02 - Cedar River WIC")
         Assert.Equal({"5001-5010", "2251-2260", "2001-2250"}, Me.Coupons())
-        Assert.Equal("54", Me.Find("lblShippedValue").Text)
+        Assert.Equal("54", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
     End Sub
 
     <Fact()>
     Public Sub RowChecksShowTheirMessagesAndBlockSaveUntilMended()
         Me.Open("01 - North Valley WIC")
-        Me.Click("Edit")
-        Me.Click("Add Row")
+        TestHost.Click(Me._view, "Edit")
+        TestHost.Click(Me._view, "Add Row")
         Assert.Contains("Quantity is required.", Me.Messages())
         Assert.Contains("Type is required.", Me.Messages())
 
@@ -158,20 +137,20 @@ Public Class LocalAgencyShipmentTests
     <Fact()>
     Public Sub RemoveRowAsksFirstAndSaveDeletesTheRow()
         Me.Open("02 - Cedar River WIC")
-        Me.Click("Edit")
+        TestHost.Click(Me._view, "Edit")
         Me.Grid.Focus()
         Me.Grid.CurrentCell = Me.Grid(0, 1)
         Using dialogs As New Dialogs("No")
-            Me.Click("Remove Row")
+            TestHost.Click(Me._view, "Remove Row")
             Assert.Equal({"Delete Confirmation"}, dialogs.Captions)
         End Using
         Assert.Equal({"2251-2260", "2001-2250"}, Me.Coupons())
 
         Using dialogs As New Dialogs("Yes")
-            Me.Click("Remove Row")
+            TestHost.Click(Me._view, "Remove Row")
         End Using
         Assert.Equal({"2251-2260"}, Me.Coupons())
-        Assert.Equal("2", Me.Find("lblShippedValue").Text)
+        Assert.Equal("2", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
         Me._shell.SaveScreen()
         Me.Reopen("02 - Cedar River WIC")
         Assert.Equal({"2251-2260"}, Me.Coupons())
@@ -192,17 +171,17 @@ Public Class LocalAgencyShipmentTests
         server.SaveFMGrowingSeason(data, "ZZ")
 
         Me.Open("02 - Cedar River WIC")
-        Assert.Equal("[6 Boxes and 0 Books]", Me.Find("lblAssignedMsg").Text)
-        Assert.True(Me.Find("lblMessage").Visible)
-        Me.Click("Edit")
+        Assert.Equal("[6 Boxes and 0 Books]", TestHost.Find(Of Control)(Me._view, "lblAssignedMsg").Text)
+        Assert.True(TestHost.Find(Of Control)(Me._view, "lblMessage").Visible)
+        TestHost.Click(Me._view, "Edit")
         Me.AddRow("06/15/" & Year, "1", "BOX", "5001")
-        Assert.Equal("62", Me.Find("lblShippedValue").Text)
-        Assert.False(Me.Find("lblMessage").Visible)
+        Assert.Equal("62", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
+        Assert.False(TestHost.Find(Of Control)(Me._view, "lblMessage").Visible)
 
         ' From the third row to last year's one row of Cedar River, and back to North Valley's one row.
-        Me.Click("< Previous")
+        TestHost.Click(Me._view, "< Previous")
         Assert.Equal({"2001-2400"}, Me.Coupons())
-        Me.Click("Next >")
+        TestHost.Click(Me._view, "Next >")
         Me.Grid.CurrentCell = Me.Grid(0, 2)
         Me.Pick("01 - North Valley WIC")
         Assert.Equal({"1001-1500"}, Me.Coupons())
@@ -222,7 +201,7 @@ Public Class LocalAgencyShipmentTests
             security.ViewLevel = CType(item(0), Level)
             security.UpdateLevel = CType(item(1), Level)
             Me.Open()
-            Dim combo As ComboBox = CType(Me.Find("cboLocalAgency"), ComboBox)
+            Dim combo As ComboBox = TestHost.Find(Of ComboBox)(Me._view, "cboLocalAgency")
             Dim names As New List(Of String)
             For Each agency As Object In combo.Items
                 names.Add(combo.GetItemText(agency))

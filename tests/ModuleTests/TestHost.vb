@@ -25,6 +25,39 @@ Public Module TestHost
         Return CType(shell.OpenView, TView)
     End Function
 
+    ''' <summary>
+    ''' A control of the view by its name.
+    ''' </summary>
+    Public Function Find(Of T As Control)(ByVal view As Control, ByVal name As String) As T
+        Return CType(view.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>
+    ''' A button inside the view (the navigator's too) by its text, without the access key's &amp;.
+    ''' </summary>
+    Public Function Button(ByVal parent As Control, ByVal text As String) As Button
+        For Each child As Control In parent.Controls
+            If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then
+                Return CType(child, Button)
+            End If
+            Dim found As Button = Button(child, text)
+            If found IsNot Nothing Then
+                Return found
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Clicks an enabled button of the view as a user does.
+    ''' </summary>
+    Public Sub Click(ByVal view As Control, ByVal text As String)
+        Dim target As Button = Button(view, text)
+        Assert.True(target.Enabled, text)
+        target.PerformClick()
+        Pump()
+    End Sub
+
     Public Sub Pump()
         For i As Integer = 1 To 5
             Application.DoEvents()
