@@ -21,22 +21,12 @@ Public Class FarmersMarketCountTranslator
     End Sub
 
     ''' <summary>
-    ''' Takes the same arguments as the other row translators. The user names are not kept, since
-    ''' no count field names a user.
+    ''' Takes the same arguments as the other row translators. Neither is kept, since no count
+    ''' field is stamped or names a user.
     ''' </summary>
     Public Sub New(ByVal stfpId As Guid, _
                    ByVal users As Dictionary(Of Guid, String))
-        Me._stfpId = stfpId
     End Sub
-
-    Public Overridable Property StfpID() As Guid
-        Get
-            Return _stfpId
-        End Get
-        Set(ByVal value As Guid)
-            _stfpId = value
-        End Set
-    End Property
 
     Protected Overrides Function BusinessToService( _
         ByVal service As Infrastructure.Interface.Services.IEntityTranslatorService, _
@@ -74,10 +64,5 @@ Public Class FarmersMarketCountTranslator
 
 #End Region
 
-#Region " Member "
-
-    Private _stfpId As Guid
-
-#End Region
 End Class
 End Namespace

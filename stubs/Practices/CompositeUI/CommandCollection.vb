@@ -32,7 +32,7 @@ Namespace Microsoft.Practices.CompositeUI
                 Dim commands As Dictionary(Of String, Command) = Me._workItem.Root.Commands._commands
                 Dim command As Command = Nothing
                 If Not commands.TryGetValue(name, command) Then
-                    command = New Command(name)
+                    command = New Command()
                     commands.Add(name, command)
                 End If
                 Return command

@@ -32,7 +32,7 @@ Namespace Microsoft.Practices.CompositeUI
                 Dim topics As Dictionary(Of String, EventTopic) = Me._workItem.Root.EventTopics._topics
                 Dim topic As EventTopic = Nothing
                 If Not topics.TryGetValue(topicName, topic) Then
-                    topic = New EventTopic(topicName)
+                    topic = New EventTopic()
                     topics.Add(topicName, topic)
                 End If
                 Return topic

@@ -49,10 +49,6 @@ Namespace Microsoft.Practices.CompositeUI
             Me._workItem.EventTopics.RemoveObject(item)
         End Sub
 
-        Public Function Contains(ByVal item As Object) As Boolean
-            Return Me._items.Contains(item)
-        End Function
-
 #End Region
 
 #Region " Friend Methods "

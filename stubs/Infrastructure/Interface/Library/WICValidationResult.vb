@@ -12,8 +12,8 @@ Namespace TALMEBEX.Infrastructure.Library
 
         Private ReadOnly _parameters As Object()
 
-        Public Sub New(ByVal messageId As String, ByVal parameters As Object(), ByVal target As Object, ByVal key As String)
-            MyBase.New(messageId, target, key)
+        Public Sub New(ByVal messageId As String, ByVal parameters As Object())
+            MyBase.New(messageId)
             Me._parameters = parameters
         End Sub
 
@@ -39,7 +39,7 @@ Namespace TALMEBEX.Infrastructure.Library
             Me._fieldName = fieldName
         End Sub
 
-        Public Overrides Sub DoValidate(ByVal objectToValidate As Object, ByVal currentTarget As Object, ByVal key As String, ByVal validationResults As ValidationResults)
+        Public Overrides Sub DoValidate(ByVal objectToValidate As Object, ByVal validationResults As ValidationResults)
             Dim empty As Boolean
             If objectToValidate Is Nothing Then
                 empty = True
@@ -49,7 +49,7 @@ Namespace TALMEBEX.Infrastructure.Library
                 empty = objectToValidate.Equals(Activator.CreateInstance(objectToValidate.GetType()))
             End If
             If empty Then
-                validationResults.AddResult(New WICValidationResult(CStr(Me._messageId), New Object() {Me._fieldName}, currentTarget, key))
+                validationResults.AddResult(New WICValidationResult(CStr(Me._messageId), New Object() {Me._fieldName}))
             End If
         End Sub
 

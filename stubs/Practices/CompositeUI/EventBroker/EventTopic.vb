@@ -13,7 +13,6 @@ Namespace Microsoft.Practices.CompositeUI.EventBroker
 
 #Region " Private Members "
 
-        Private ReadOnly _name As String
         Private ReadOnly _subscriptions As New List(Of Subscription)
         Private ReadOnly _publications As New List(Of Publication)
 
@@ -21,19 +20,12 @@ Namespace Microsoft.Practices.CompositeUI.EventBroker
 
 #Region " Constructor "
 
-        Friend Sub New(ByVal name As String)
-            Me._name = name
+        Friend Sub New()
         End Sub
 
 #End Region
 
 #Region " Public Members "
-
-        Public ReadOnly Property Name() As String
-            Get
-                Return Me._name
-            End Get
-        End Property
 
         ''' <summary>
         ''' Calls the subscribers in subscription order with the same sender and e, so a subscriber

@@ -26,7 +26,7 @@ Namespace Microsoft.Practices.EnterpriseLibrary.Validation
                 End If
                 Dim value As Object = prop.GetValue(target, Nothing)
                 For Each validator As ValidatorAttribute In validators
-                    validator.DoValidate(value, target, prop.Name, results)
+                    validator.DoValidate(value, results)
                 Next
             Next
             Return results

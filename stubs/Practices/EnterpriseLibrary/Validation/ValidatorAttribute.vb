@@ -12,7 +12,7 @@ Namespace Microsoft.Practices.EnterpriseLibrary.Validation
         ''' <summary>
         ''' Checks the property value and adds a ValidationResult for each failure.
         ''' </summary>
-        Public MustOverride Sub DoValidate(ByVal objectToValidate As Object, ByVal currentTarget As Object, ByVal key As String, ByVal validationResults As ValidationResults)
+        Public MustOverride Sub DoValidate(ByVal objectToValidate As Object, ByVal validationResults As ValidationResults)
 
     End Class
 
