@@ -405,8 +405,9 @@ Public Class LocalAgencyShipmentView
         If Me.grdShipment.RowValid Then
             ' Mono's AddNew leaves the position where it was, so the new row is made current here.
             Me.bsFmGrowingSeasonDetail.Position = Me.bsFmGrowingSeasonDetail.IndexOf(Me.bsFmGrowingSeasonDetail.AddNew())
-            ' Puts the new row on column 0 (Record Date) and opens it for editing.
-            Me.grdShipment.CurrentCell = Me.grdShipment.Item(0, Me.grdShipment.CurrentCell.RowIndex)
+            ' Puts the new row on column 0 (Record Date) and opens it for editing; the row comes from the
+            ' source's position, as Mono's empty grid has no current cell.
+            Me.grdShipment.CurrentCell = Me.grdShipment.Item(0, Me.bsFmGrowingSeasonDetail.Position)
             Me.grdShipment.BeginEdit(True)
         End If
     End Sub

@@ -5,7 +5,7 @@ set -euo pipefail
 cd "$(dirname "$0")/../.."
 dotnet build stubs/Shell/Shell.vbproj
 bash stubs/printer.sh
-export MONO_IOMAP=all
+export MONO_IOMAP=all LANG=en_US.UTF-8
 if [ -n "${DISPLAY:-}" ]; then
     mono stubs/Shell/bin/Debug/net48/Shell.exe
 else

@@ -92,20 +92,24 @@ Public Class LocalAgencyShipmentTests
 
     <Fact()>
     Public Sub AddedRowIsSavedWithItsEndCouponAndCountsAsShipped()
-        Me.Open("02 - Cedar River WIC")
-        Assert.Equal("[10 Boxes and 2 Books]", TestHost.Find(Of Control)(Me._view, "lblEstimatedMsg").Text)
-        Assert.Equal("52", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
+        ' Elkhorn Family Health has no shipments yet, so its grid starts with no current cell.
+        Me.Open("03 - Elkhorn Family Health")
+        Assert.Equal("[9 Boxes and 4 Books]", TestHost.Find(Of Control)(Me._view, "lblEstimatedMsg").Text)
+        Assert.Empty(Me.Coupons())
         TestHost.Click(Me._view, "Edit")
-        Me.AddRow("06/15/" & Year, "2", "BOOK", "5001")
+        TestHost.Click(Me._view, "Add Row")
+        Assert.True(Me.Grid.IsCurrentCellInEditMode)
+        Assert.Equal(0, Me.Grid.CurrentCell.ColumnIndex)
+        Me.Type(0, "06/12/" & Year, "2", "BOOK", "3001")
         Assert.Empty(Me.Messages())
-        Assert.Equal("[5 Boxes and 4 Books]", TestHost.Find(Of Control)(Me._view, "lblShippedMsg").Text)
+        Assert.Equal("[0 Boxes and 2 Books]", TestHost.Find(Of Control)(Me._view, "lblShippedMsg").Text)
 
         Me._shell.SaveScreen()
         TestHost.Pump()
-        Assert.Equal("54", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
-        Me.Reopen("02 - Cedar River WIC")
-        Assert.Equal({"5001-5010", "2251-2260", "2001-2250"}, Me.Coupons())
-        Assert.Equal("54", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
+        Assert.Equal("2", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
+        Me.Reopen("03 - Elkhorn Family Health")
+        Assert.Equal({"3001-3010"}, Me.Coupons())
+        Assert.Equal("2", TestHost.Find(Of Control)(Me._view, "lblShippedValue").Text)
     End Sub
 
     <Fact()>
