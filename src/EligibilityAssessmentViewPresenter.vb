@@ -493,7 +493,6 @@ Public Class EligibilityAssessmentViewPresenter
         Application.DoEvents()
     End Sub
 
-    <EventSubscription("Close", Thread:=ThreadOption.UserInterface)>
     Private Function CheckAndSave() As Boolean
         View.SetFocus()
         Dim response As Boolean = True

@@ -174,7 +174,6 @@ Public Class GrowingSeasonDetailViewPresenter
         Return errorList.Count = 0
     End Function
 
-    <EventSubscription("Close", Thread:=ThreadOption.UserInterface)> _
     Private Function CheckAndSave() As Boolean
         View.SetFocus()
         Dim bSuccess As Boolean = True

@@ -512,7 +512,6 @@ Public Class LocalAgencyShipmentViewPresenter
         Return msgresult
     End Function
 
-    <EventSubscription("Close", Thread:=ThreadOption.UserInterface)> _
    Private Function CheckAndSave() As Boolean
 
         View.SetFocus()

@@ -98,10 +98,10 @@ Namespace Microsoft.Practices.CompositeUI
             ' Private methods of base classes are only seen on the class that declares them.
             While type IsNot Nothing
                 For Each method As MethodInfo In type.GetMethods(AllInstance Or BindingFlags.DeclaredOnly)
-                    If Not Builder.IsHandler(method) Then
-                        Continue For
-                    End If
                     For Each subscription As EventSubscriptionAttribute In method.GetCustomAttributes(GetType(EventSubscriptionAttribute), False)
+                        If Not Builder.IsHandler(method) Then
+                            Throw New ArgumentException(type.Name & "." & method.Name & " cannot subscribe to """ & subscription.Topic & """: it is no (sender, e) event handler.")
+                        End If
                         workItem.EventTopics(subscription.Topic).AddSubscription(item, method, subscription.Thread)
                     Next
                 Next
@@ -110,7 +110,8 @@ Namespace Microsoft.Practices.CompositeUI
         End Sub
 
         ''' <summary>
-        ''' Only methods shaped (sender As Object, e As some EventArgs) can receive a topic.
+        ''' Only methods shaped (sender As Object, e As some EventArgs) can receive a topic; the
+        ''' builder refuses any other subscriber.
         ''' </summary>
         Private Shared Function IsHandler(ByVal method As MethodInfo) As Boolean
             Dim parameters As ParameterInfo() = method.GetParameters()
