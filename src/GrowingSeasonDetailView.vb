@@ -239,9 +239,9 @@ Public Class GrowingSeasonDetailView
 #Region "Utilities"
 
     ''' <summary>
-    ''' Add is enabled only when every season starting in the current year has status "D"; with
-    ''' no season this year both counts are 0, so Add is enabled. A status other than "A" or "D"
-    ''' counts in aCounter but in neither list, so it blocks Add.
+    ''' Add is enabled only when the user may add and every season starting in the current year
+    ''' has status "D"; with no season this year both counts are 0, so Add is enabled. A status
+    ''' other than "A" or "D" counts in aCounter but in neither list, so it blocks Add.
     ''' </summary>
     Private Sub ChekcCurrentGrowingSeason()
         ' Without edit rights the navigator buttons keep whatever state they already had.
@@ -272,9 +272,9 @@ Public Class GrowingSeasonDetailView
                 ' Both branches give the same Add rule; only the Edit rule below depends on
                 ' the current season's year.
                 If CurrentBoundItem.SeasonStartDt.Year = aYear Then
-                    Me.baseNavigatorUserControl.NavigatorAddIsEnabled = (aNonUpdatableGS.Count = aCounter)
+                    Me.baseNavigatorUserControl.NavigatorAddIsEnabled = _canAdd AndAlso (aNonUpdatableGS.Count = aCounter)
                 Else
-                    If aNonUpdatableGS.Count = aCounter Then
+                    If _canAdd AndAlso aNonUpdatableGS.Count = aCounter Then
                         Me.baseNavigatorUserControl.NavigatorAddIsEnabled = True
                     Else
                         Me.baseNavigatorUserControl.NavigatorAddIsEnabled = False

@@ -1,6 +1,8 @@
 ' Growing Season Detail as the host opens it: browsing the seasons, adding one while this year's are
-' deactivated, and editing, deactivating, reactivating and saving this year's.
+' deactivated and the user may add, and editing, deactivating, reactivating and saving this year's.
 Imports TALMEBEX.Infrastructure.Control
+Imports TALMEBEX.Infrastructure.Interface
+Imports TALMEBEX.SecurityController.Interface.Services
 Imports TALMEBEX.Services.SystemAdministration.BusinessObjects
 Imports TALMEBEX.SystemAdminCSProxyService
 Imports TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail
@@ -107,6 +109,45 @@ Public Class GrowingSeasonDetailTests
         Assert.True(Me.Shows("Pat Tester"))
         Assert.False(TestHost.Button(Me._view, "Add").Enabled)
     End Sub
+
+    <Fact()>
+    Public Sub AddStaysOffForAUserWhoMayEditButNotAdd()
+        Assert.True(Me._shell.CloseScreen())
+        Me._shell.RootWorkItem.Services.Add(Of ISecurityService)(New LevelSecurity() With {.Access = New EditOnly()})
+        Dim view As GrowingSeasonDetailView = TestHost.OpenScreen(Of GrowingSeasonDetailView)(Me._shell, "Growing Season Detail")
+        TestHost.Click(view, "Next >")
+        TestHost.Click(view, "Edit")
+        CType(view.Controls.Find("chkDeactivate", True)(0), CheckBox).Checked = True
+        TestHost.Pump()
+        Me._shell.SaveScreen()
+        Assert.Equal("D", Server(Me._shell)(1).Status)
+        Assert.False(TestHost.Button(view, "Add").Enabled)
+    End Sub
+
+    ''' <summary>
+    ''' A user who may edit but not add.
+    ''' </summary>
+    Private Class EditOnly
+        Implements IUnitAccess
+
+        Public ReadOnly Property CanAdd As Boolean Implements IUnitAccess.CanAdd
+            Get
+                Return False
+            End Get
+        End Property
+
+        Public ReadOnly Property CanEdit As Boolean Implements IUnitAccess.CanEdit
+            Get
+                Return True
+            End Get
+        End Property
+
+        Public ReadOnly Property CanDelete As Boolean Implements IUnitAccess.CanDelete
+            Get
+                Return False
+            End Get
+        End Property
+    End Class
 
     <Fact()>
     Public Sub EditsDeactivatesAndReactivatesThisYearsSeason()

@@ -215,27 +215,4 @@ Public Class LocalAgencyShipmentTests
         Next
     End Sub
 
-    ''' <summary>
-    ''' The stand-in security with the levels a test sets.
-    ''' </summary>
-    Private Class LevelSecurity
-        Implements ISecurityService
-
-        Private ReadOnly _settings As New TALMEBEX.SecurityController.Services.SecurityService()
-        Public ViewLevel As Level
-        Public UpdateLevel As Level
-
-        Public Function GetUnitPermission(ByVal viewName As String, Optional ByVal LAID As Guid? = Nothing) As IUnitAccess Implements ISecurityService.GetUnitPermission
-            Return Me._settings.GetUnitPermission(viewName, LAID)
-        End Function
-
-        Public Function GetViewPermissionLevel(ByVal unitName As String) As Level Implements ISecurityService.GetViewPermissionLevel
-            Return Me.ViewLevel
-        End Function
-
-        Public Function GetUpdatePermissionLevel(ByVal unitName As String) As Level Implements ISecurityService.GetUpdatePermissionLevel
-            Return Me.UpdateLevel
-        End Function
-    End Class
-
 End Class

@@ -1,4 +1,8 @@
-' Test helpers: the example host as the tests start it, and answers to the module's message boxes.
+' Test helpers: the example host as the tests start it, answers to the module's message boxes, and the
+' user's rights and levels a test sets.
+Imports TALMEBEX.Infrastructure.Interface
+Imports TALMEBEX.SecurityController.Interface.Services
+
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -118,4 +122,28 @@ Public Class Dialogs
         Me._timer.Dispose()
     End Sub
 
+End Class
+
+''' <summary>
+''' The stand-in security with the levels a test sets and, when it sets them, the rights.
+''' </summary>
+Public Class LevelSecurity
+    Implements ISecurityService
+
+    Private ReadOnly _settings As New TALMEBEX.SecurityController.Services.SecurityService()
+    Public ViewLevel As Level
+    Public UpdateLevel As Level
+    Public Access As IUnitAccess
+
+    Public Function GetUnitPermission(ByVal viewName As String, Optional ByVal LAID As Guid? = Nothing) As IUnitAccess Implements ISecurityService.GetUnitPermission
+        Return If(Me.Access, Me._settings.GetUnitPermission(viewName, LAID))
+    End Function
+
+    Public Function GetViewPermissionLevel(ByVal unitName As String) As Level Implements ISecurityService.GetViewPermissionLevel
+        Return Me.ViewLevel
+    End Function
+
+    Public Function GetUpdatePermissionLevel(ByVal unitName As String) As Level Implements ISecurityService.GetUpdatePermissionLevel
+        Return Me.UpdateLevel
+    End Function
 End Class
