@@ -198,8 +198,8 @@ Partial Public Class EligibilityAssessmentView
                 Dim allList As New ClientList(Of cFMGrowingSeason)
                 Dim count As Integer = 0
                 Dim typeList As New List(Of String)
-                ' The year is taken from UTC time and compared with each season's start date.
-                Dim year As Integer = DateTime.UtcNow.Year
+                ' The current year is compared with each season's start date.
+                Dim year As Integer = DateTime.Now.Year
                 For Each GrowingSeason As cFMGrowingSeason In _presenter.data.cFMGrowingSeasonList
                     If GrowingSeason.SeasonStartDt.Year.Equals(year) Then
                         count += 1

@@ -252,9 +252,7 @@ Public Class GrowingSeasonDetailView
                 Dim aCounter As Integer = 0
                 Dim aCharList As New List(Of String)
                 Dim aYear As Integer
-                ' The year comes from the UTC clock, so near New Year it can differ from the
-                ' local year.
-                aYear = DateTime.UtcNow.Year
+                aYear = DateTime.Now.Year
                 For Each aGrowingseason As cFMGrowingSeason In _presenter.data.cFMGrowingSeasonList
 
                     If aGrowingseason.SeasonStartDt.Year.Equals(aYear) Then

@@ -304,9 +304,9 @@ Public Class LocalAgencyShipmentView
                 Dim completedgrowingseason As New ClientList(Of cFMGrowingSeason)
                 Dim completedgseason As Integer = 0
                 Dim baselist As New List(Of String)
-                Dim yearfromDB As Integer = System.DateTime.UtcNow.Year
+                Dim yearfromDB As Integer = System.DateTime.Now.Year
 
-                ' Counts every season starting in the current UTC year. If all of them have status
+                ' Counts every season starting in the current year. If all of them have status
                 ' "D", the current one stays editable; otherwise only a status "A" season can be
                 ' edited.
                 For Each gr As cFMGrowingSeason In _presenter.data.cFMGrowingSeasonList
