@@ -423,11 +423,13 @@ Public Class LocalAgencyShipmentView
 
             bsFmGrowingSeasonDetail.Remove(grdShipment.CurrentRow.DataBoundItem())
             ' Removing a row clears the blocked state, because the invalid row may be the one
-            ' removed. The totals and messages are then recalculated and the labels reread.
+            ' removed; the rows left are validated again. The totals and messages are then
+            ' recalculated and the labels reread.
             Me.grdShipment.RowValid = True
             Me.cboLocalAgency.ReadOnly = False
             Me.baseNavigatorUserControl.EnableNavigation = True
             _presenter.ClearMessages()
+            ValidateFMgrowingSeasonHeader()
             _presenter.CalculateQtyShipped()
             _presenter.CalculateShippedMessage()
             Me.bsFmGrowingSeasonHeader.ResetBindings(False)
