@@ -755,6 +755,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         ' PageUnit is Point at this moment, so the page-number position is
                         ' converted with *72, unlike the later footers drawn in inches.
                         oGraphic.DrawString("Page " & (_currentIndex + 1).ToString & " of " & CalculateTotPage().ToString, tfont, Brushes.Black, (xCord + 5.5) * 72, footheight1 * 72)
+                        _currentIndex += 1
                         e.Graphics.DrawImage(_presenter.FooterImage, 400, yT + iVal + 2, 144, 36)
                         Exit Sub
                     Else
@@ -818,10 +819,10 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
 
                 nPageNo += 1
                 _currAssessmentResult += 1
-                _currentIndex += 1
                 e.HasMorePages = True
 
                 oGraphic.DrawString("Page " & (_currentIndex + 1).ToString & " of " & CalculateTotPage().ToString, tfont, Brushes.Black, xCord + 5.5, footheight1)
+                _currentIndex += 1
 
                 oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, legheight, cordx)
                 cpy = yT / 72
@@ -907,8 +908,8 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         NewPage = True
                         nPageNo += 1
                         e.HasMorePages = True
-                        _currentIndex += 1
                         oGraphic.DrawString("Page " & (_currentIndex + 1).ToString & " of " & CalculateTotPage().ToString, tfont, Brushes.Black, xCord + 5.5, footheight1)
+                        _currentIndex += 1
                         e.Graphics.DrawImage(_presenter.FooterImage, 400, yfT + nHeaderHeight + 2, 144, 36)
                         Exit Sub
                     Else
@@ -990,7 +991,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
 
                 nPageNo += 1
                 _currAssessmentResult += 1
-                _currentIndex += 1
                 ' The agency grid is the last section, so no more pages are requested.
                 e.HasMorePages = False
 
@@ -1009,13 +1009,14 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
         e.HasMorePages = False
         oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, legheight, cordx)
         oGraphic.DrawString("Page " & (_currentIndex + 1).ToString & " of " & CalculateTotPage().ToString, tfont, Brushes.Black, xCord + 5.5, footheight1)
+        _currentIndex += 1
         oGraphic = Nothing
     End Sub
 
     ''' <summary>
     ''' Estimates the page count from the list sizes. It starts at 2 pages and adds one more for 9
-    ''' to 20 grid rows, or one per further 13 rows beyond 21 (floored). An agency count of 16 to 32
-    ''' sets the result to 1 instead of adding to it. For 47 grid rows: 47-21=26 and 26/13=2, so 4.
+    ''' to 20 grid rows, or one per further 13 rows beyond 21 (floored), and one more for 16 to 32
+    ''' agencies. For 47 grid rows: 47-21=26 and 26/13=2, so 4.
     ''' For 60 agencies, 27/18 floors to 1 more page.
     ''' </summary>
     Private Function CalculateTotPage() As String
@@ -1031,7 +1032,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
             End If
         End If
         If newLaFmCountList.Count > 15 And newLaFmCountList.Count < 33 Then
-            tot = 1
+            tot = tot + 1
         ElseIf newLaFmCountList.Count >= 33 Then
             Dim totr As Integer = newLaFmCountList.Count - 33
             If totr > 0 Then
