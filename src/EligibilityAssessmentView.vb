@@ -89,7 +89,7 @@ Partial Public Class EligibilityAssessmentView
 
         ' set all form controls with security settings
         MyBase.SetSecurity()
-        ChekcCurrentGrowingSeason()
+        CheckCurrentGrowingSeason()
         CalculateEstimatedAmount()
         'check read only after SetSecurity since setting read only will set control enabled for user admin
         MakeReadOnly(True)
@@ -139,7 +139,7 @@ Partial Public Class EligibilityAssessmentView
         End With
         lblMessage.Text = String.Empty
         btnAssignParticipant.Enabled = False
-        ChekcCurrentGrowingSeason()
+        CheckCurrentGrowingSeason()
     End Sub
     Public Overloads Sub BindData(ByVal position As Integer) Implements IEligibilityAssessmentView.BindData
         BindData()
@@ -189,7 +189,7 @@ Partial Public Class EligibilityAssessmentView
     ''' current-year season has status "D", and otherwise only when it has status "A". Add and
     ''' Delete are always disabled here.
     ''' </summary>
-    Private Sub ChekcCurrentGrowingSeason()
+    Private Sub CheckCurrentGrowingSeason()
         If _canEdit Then
             If Not CurrentBoundItem Is Nothing Then
                 Me.baseNavigatorUserControl.NavigatorDeleteIsEnabled = False
@@ -257,7 +257,7 @@ Partial Public Class EligibilityAssessmentView
         ' Mono raises this once with Position -1 while a new DataSource is pushed to a non-empty
         ' list (Current then throws); the move to the first row follows.
         If bsGrowingSeason.Position < 0 AndAlso bsGrowingSeason.Count > 0 Then Exit Sub
-        ChekcCurrentGrowingSeason()
+        CheckCurrentGrowingSeason()
         CalculateEstimatedAmount()
         BindCounties()
         lblMessage.Text = String.Empty
@@ -319,8 +319,8 @@ Partial Public Class EligibilityAssessmentView
                 declinePart = (1 - declinePercent)
                 Dim EstimatedParticipantsRemain As Decimal = CurrentBoundItem.EstimatedPartCount * declinePart
                 Dim EstimatedParticipantRedeem As Decimal = EstimatedParticipantsRemain * redempt
-                Dim priceperbut As Decimal = CurrentBoundItem.PricePerCheckAmt
-                Dim TotEstAmount As Decimal = EstimatedParticipantRedeem * priceperbut
+                Dim pricePerCheck As Decimal = CurrentBoundItem.PricePerCheckAmt
+                Dim TotEstAmount As Decimal = EstimatedParticipantRedeem * pricePerCheck
                 Dim perbook As Decimal
                 perbook = CurrentBoundItem.ChecksPerBookNr
                 Dim TotEstAmount1 As Decimal = TotEstAmount * perbook
@@ -351,7 +351,7 @@ Partial Public Class EligibilityAssessmentView
     Private _currentIndex As Integer = 0
 
     Private Sub btnPrintAssessment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintAssessment.Click
-        Dim isua As Boolean = False
+        Dim hasCountyChanges As Boolean = False
         ' This runs before the null check, so it is also called with Nothing when no season is
         ' selected.
         _presenter.SaveinWorkItem(CurrentBoundItem)
@@ -360,16 +360,16 @@ Partial Public Class EligibilityAssessmentView
             btnAssignParticipant.Enabled = True
             For Each FMCntyGrowingSeason As cFMGrowingSeasonCounty In CurrentBoundItem.cFMGrowingSeasonCountyList
                 If FMCntyGrowingSeason.isNew Or FMCntyGrowingSeason.isChanged Then
-                    isua = True
+                    hasCountyChanges = True
 
                 End If
             Next
             If CurrentBoundItem.cFMGrowingSeasonCountyDeletedList.Count > 0 Then
-                isua = True
+                hasCountyChanges = True
             End If
             ' Print first saves when the season or its county selections have pending changes.
             ' If the user declines the save confirmation, nothing is printed.
-            If CurrentBoundItem.isChanged OrElse isua Then
+            If CurrentBoundItem.isChanged OrElse hasCountyChanges Then
                 If _presenter.SaveConfirmation = True Then
                     _presenter.SaveEligibilityAssessment()
                     PrintData()
@@ -439,9 +439,9 @@ Partial Public Class EligibilityAssessmentView
                 If FMGrowingSeasonCount.cFarmersMarketCountList.Count > 0 Then
                     entcountyname = countynameslist.Item(i)
                 End If
-                Dim srarhlist As New Hashtable
-                srarhlist.Add("CountyName", entcountyname)
-                FMGrowingSeasonCount.cFarmersMarketCountList.FindIntheList(srarhlist, ffclinicnew)
+                Dim searchList As New Hashtable
+                searchList.Add("CountyName", entcountyname)
+                FMGrowingSeasonCount.cFarmersMarketCountList.FindIntheList(searchList, ffclinicnew)
                 ' Agencies within the county are made distinct the same way by sorting on
                 ' FFLocalAgencyID, and clinics below by sorting on FFClinicID.
                 ffclinicnew.SortList("FFLocalAgencyID", System.ComponentModel.ListSortDirection.Ascending)
@@ -464,7 +464,7 @@ Partial Public Class EligibilityAssessmentView
                     Dim FFClinicLevel As New ClientList(Of cFarmersMarketCount)
                     Dim FFclinicId As Int16
                     Dim distinctffclinic As New ArrayList
-                    Dim istooAdd As Boolean = False
+                    Dim isToAdd As Boolean = False
 
                     For j = 0 To (CInt(clinicList.Count()) - 1)
                         Fmcount = New FMCount
@@ -478,24 +478,24 @@ Partial Public Class EligibilityAssessmentView
                             LAfmcount.LAName = GetLAName(FFclinicId, FMGrowingSeasonCount.cFarmersMarketCountList)
                         End If
 
-                        Dim ffsrarhlist As New Hashtable
-                        ffsrarhlist.Add("FFLocalAgencyID", FFclinicId)
-                        ffclinicnew.FindIntheList(ffsrarhlist, FFClinicLevel)
+                        Dim ffSearchList As New Hashtable
+                        ffSearchList.Add("FFLocalAgencyID", FFclinicId)
+                        ffclinicnew.FindIntheList(ffSearchList, FFClinicLevel)
                         FFClinicLevel.SortList("FFClinicID", System.ComponentModel.ListSortDirection.Ascending)
                         If FFClinicLevel.Count > 0 Then
                             Dim currClinicId As String = (FFClinicLevel.Item(0).FFClinicID)
-                            istooAdd = False
+                            isToAdd = False
                             distinctffclinic = New ArrayList
                             For Each ffcli As cFarmersMarketCount In FFClinicLevel
                                 If (currClinicId = ffcli.FFClinicID) Then
-                                    If istooAdd = False Then
+                                    If isToAdd = False Then
                                         distinctffclinic.Add(currClinicId)
-                                        istooAdd = True
+                                        isToAdd = True
                                     End If
                                 Else
                                     currClinicId = ffcli.FFClinicID
                                     distinctffclinic.Add(currClinicId)
-                                    istooAdd = True
+                                    isToAdd = True
                                 End If
                             Next
                             ' StateTotal counts distinct clinics, not participants. It ends up
@@ -558,7 +558,7 @@ Partial Public Class EligibilityAssessmentView
         SetCursor(Cursors.Default)
 
         bsFMCount.DataSource = newFmcountList
-        Dim newclienlist As New ClientList(Of FMCountLA)
+        Dim mergedLaFmCountList As New ClientList(Of FMCountLA)
         Dim entLA As String = String.Empty
         ' Agencies are sorted by name and rows with the same name are summed. An agency
         ' serving two counties with 40 and 25 eligible appears once with 65. The merged list
@@ -583,11 +583,11 @@ Partial Public Class EligibilityAssessmentView
                     Next
 
                 End If
-                newclienlist.Add(entLAFM)
+                mergedLaFmCountList.Add(entLAFM)
             End If
 
         Next
-        bsFMCountLA.DataSource = newclienlist
+        bsFMCountLA.DataSource = mergedLaFmCountList
 
 
         Dim vPrintPreviewDialog As New PrintPreviewDialog
@@ -1176,8 +1176,8 @@ Partial Public Class EligibilityAssessmentView
                                                                                                 rowat, cellwidth, height), _
                                                                                                 oStringFormat)
                         Else
-                            Dim newsmy As String = CInt(cell.Value).ToString("###,###,##0")
-                            e.Graphics.DrawString(newsmy, _
+                            Dim formattedCount As String = CInt(cell.Value).ToString("###,###,##0")
+                            e.Graphics.DrawString(formattedCount, _
                                      cell.InheritedStyle.Font, _
                                                                 New System.Drawing.SolidBrush(cell.InheritedStyle.ForeColor), _
                                                                 New System.Drawing.RectangleF(_columnsDisplayedAt(currentcolumn), _
@@ -1312,8 +1312,8 @@ Partial Public Class EligibilityAssessmentView
                             oStringFormatf.Alignment = StringAlignment.Center
                             oStringFormatf.LineAlignment = StringAlignment.Center
                             oStringFormatf.Trimming = StringTrimming.EllipsisCharacter
-                            Dim newsmy As String = CInt(cellla.Value).ToString("###,###,##0")
-                            e.Graphics.DrawString(newsmy, _
+                            Dim formattedCount As String = CInt(cellla.Value).ToString("###,###,##0")
+                            e.Graphics.DrawString(formattedCount, _
                                      cellla.InheritedStyle.Font, _
                                                                 New System.Drawing.SolidBrush(cellla.InheritedStyle.ForeColor), _
                                                                 New System.Drawing.RectangleF(_columnsDisplayedAt(currentcolumnf), _
@@ -1425,7 +1425,7 @@ Partial Public Class EligibilityAssessmentView
     Private nPageNo As Int16
     Private Header As String = String.Empty
     Private sUserName As String = String.Empty
-    Private nRowsPerPagwe As Int32
+    Private nRowsPerPage As Int32
     Private _assessmentInputPage As Boolean = False
     Private _assessmentResultPage As Boolean = False
     Private _columnsDisplayedAt As New ArrayList

@@ -48,7 +48,7 @@ Public Class EligibilityAssessmentViewPresenter
     Private _codeService As ICodeService
     Private _translator As IEntityTranslatorService
     Private _eligibilityAssessmentEntity As cFMGrowingSeasonDatasetEntity
-    Private _participantFamrmersCountyEntity As ParticipantFarmerCountDataSetEntity
+    Private _participantFarmersCountyEntity As ParticipantFarmerCountDataSetEntity
     Private _systemParmService As ISystemParameterService
     Private _strErrormsg As StringBuilder
     ''' <summary>
@@ -117,7 +117,7 @@ Public Class EligibilityAssessmentViewPresenter
 
         Else
 
-            Dim eligibilityData As FMGrowingSeasonDatasetEntity = _eligibilityAssessmentService.GetFMGrowingSeason(StateAbrreviation)
+            Dim eligibilityData As FMGrowingSeasonDatasetEntity = _eligibilityAssessmentService.GetFMGrowingSeason(StateAbbreviation)
             _eligibilityAssessmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(eligibilityData)
 
         End If
@@ -167,7 +167,7 @@ Public Class EligibilityAssessmentViewPresenter
         End Set
     End Property
 
-    Public ReadOnly Property StateAbrreviation() As String
+    Public ReadOnly Property StateAbbreviation() As String
         Get
             ' Read from the system parameter service on every access. Nothing is cached.
             Return _systemParmService.GetSystemParameter("System.StateAbbrev").CharacterValue
@@ -258,8 +258,8 @@ Public Class EligibilityAssessmentViewPresenter
                 ' The in-memory entity is trimmed before it is sent, so it is reloaded from
                 ' the service afterwards rather than kept.
                 _eligibilityAssessmentEntity.RemoveUnchanged()
-                _eligibilityAssessmentService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_eligibilityAssessmentEntity), StateAbrreviation)
-                _eligibilityAssessmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(_eligibilityAssessmentService.GetFMGrowingSeason(StateAbrreviation))
+                _eligibilityAssessmentService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_eligibilityAssessmentEntity), StateAbbreviation)
+                _eligibilityAssessmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(_eligibilityAssessmentService.GetFMGrowingSeason(StateAbbreviation))
                 ' Only this path refreshes the cached growing seasons.
                 ' SaveEligibilityAssessment does not.
                 WorkItem.Services.Get(Of ICacheConfigService)(True).UpdateFMGrowingSeason()
@@ -287,8 +287,8 @@ Public Class EligibilityAssessmentViewPresenter
         Dim currentFMGrowingSeason As cFMGrowingSeason = View.CurrentBoundItem
         If _eligibilityAssessmentEntity.CheckIfSaveNeeded() Then
             _eligibilityAssessmentEntity.RemoveUnchanged()
-            _eligibilityAssessmentService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_eligibilityAssessmentEntity), StateAbrreviation)
-            _eligibilityAssessmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(_eligibilityAssessmentService.GetFMGrowingSeason(StateAbrreviation))
+            _eligibilityAssessmentService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_eligibilityAssessmentEntity), StateAbbreviation)
+            _eligibilityAssessmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(_eligibilityAssessmentService.GetFMGrowingSeason(StateAbbreviation))
         End If
         View.MakeReadOnly(True)
         If currentFMGrowingSeason Is Nothing Then

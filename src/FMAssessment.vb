@@ -198,17 +198,17 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                             Next
                             _ClinicCount += clinicid.Count
                             Dim k As Integer = 0
-                            Dim fmclinicd As Integer
+                            Dim fmClinicId As Integer
                             Dim clinicFM As Integer
 
                             Dim fmSingleClinicList As New ClientList(Of cFarmersMarketCount)
                             For k = 0 To clinicid.Count - 1
                                 newFmCount = New FMCount
                                 If fmLaClinicList.Count > 0 Then
-                                    fmclinicd = clinicid(k)
+                                    fmClinicId = clinicid(k)
                                 End If
                                 Dim findClinic As New Hashtable
-                                findClinic.Add("FFClinicID", fmclinicd)
+                                findClinic.Add("FFClinicID", fmClinicId)
                                 fmLaClinicList.FindIntheList(findClinic, fmSingleClinicList)
                                 If fmSingleClinicList.Count > 0 Then
                                     ' Each source row carries one participant type, so a clinic's
@@ -231,11 +231,11 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                                 End If
 
                             Next
-                            Dim neweFMac As New FMCount
-                            neweFMac = CreateTotalCount(newFmCount, clinicList)
+                            Dim agencyTotal As New FMCount
+                            agencyTotal = CreateTotalCount(newFmCount, clinicList)
                             ' An agency's eligible participants are the sum of its clinic rows'
                             ' totals.
-                            newLaFmCount.EligPart = neweFMac.Total
+                            newLaFmCount.EligPart = agencyTotal.Total
 
                             newLaFmCountList.Add(newLaFmCount)
                         End If
@@ -445,13 +445,13 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                     End If
                 Next
                 newfmcount.I9to12 = cl
-                Dim slinckTotal As Integer
+                Dim grandTotal As Integer
                 For Each fmm As FMCount In newfmll
                     ' The grand total adds all ten category fields of each county total row
                     ' directly, independent of the per-category sums above.
-                    slinckTotal = slinckTotal + CInt(fmm.Pregnant) + CInt(fmm.Bf) + CInt(fmm.NotBf) + CInt(fmm.I6to8) + CInt(fmm.I9to12) + CInt(fmm.Child12to17) + CInt(fmm.Child18to23) + CInt(fmm.Child24to35) + CInt(fmm.Child36to47) + CInt(fmm.Child48to60)
+                    grandTotal = grandTotal + CInt(fmm.Pregnant) + CInt(fmm.Bf) + CInt(fmm.NotBf) + CInt(fmm.I6to8) + CInt(fmm.I9to12) + CInt(fmm.Child12to17) + CInt(fmm.Child18to23) + CInt(fmm.Child24to35) + CInt(fmm.Child36to47) + CInt(fmm.Child48to60)
                 Next
-                newfmcount.Total = slinckTotal
+                newfmcount.Total = grandTotal
             End If
         End If
         Return newfmcount

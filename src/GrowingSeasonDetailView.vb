@@ -59,7 +59,7 @@ Public Class GrowingSeasonDetailView
         End If
 
         MyBase.SetSecurity()
-        ChekcCurrentGrowingSeason()
+        CheckCurrentGrowingSeason()
         MakeReadOnly(True)
 
     End Sub
@@ -71,7 +71,7 @@ Public Class GrowingSeasonDetailView
         Me.NavigatorControl.BindingSource = Me.bsGrowingSeason
         Me.baseNavigatorUserControl.ResetCurrent()
 
-        ChekcCurrentGrowingSeason()
+        CheckCurrentGrowingSeason()
     End Sub
 
     Public Sub BindData(ByVal newID As System.Guid) Implements IGrowingSeasonDetailView.BindData
@@ -186,7 +186,7 @@ Public Class GrowingSeasonDetailView
                 Dim a As Boolean = ValidateData()
                 Me.baseNavigatorUserControl.Enabled = a
                 chkDeactivate.Enabled = a
-                ChekcCurrentGrowingSeason()
+                CheckCurrentGrowingSeason()
 
             End If
 
@@ -243,7 +243,7 @@ Public Class GrowingSeasonDetailView
     ''' has status "D"; with no season this year both counts are 0, so Add is enabled. A status
     ''' other than "A" or "D" counts in aCounter but in neither list, so it blocks Add.
     ''' </summary>
-    Private Sub ChekcCurrentGrowingSeason()
+    Private Sub CheckCurrentGrowingSeason()
         ' Without edit rights the navigator buttons keep whatever state they already had.
         If _canEdit Then
             If CurrentBoundItem IsNot Nothing Then
@@ -358,7 +358,7 @@ Public Class GrowingSeasonDetailView
     End Function
 
     Private Sub bsGrowingSeason_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles bsGrowingSeason.PositionChanged
-        ChekcCurrentGrowingSeason()
+        CheckCurrentGrowingSeason()
     End Sub
 #End Region
 End Class

@@ -68,7 +68,7 @@ Public Class GrowingSeasonDetailViewPresenter
             Dim id As Integer = CType(WorkItem.State(CStr(0)), Integer)
             MyBase.View.BindData(id)
         Else
-            Dim entity As FMGrowingSeasonDatasetEntity = _growingSeasondetailService.GetFMGrowingSeason(StateAbrreviation)
+            Dim entity As FMGrowingSeasonDatasetEntity = _growingSeasondetailService.GetFMGrowingSeason(StateAbbreviation)
             _growingseasondetailEntity = _translator.Translate(Of TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)(entity)
             MyBase.View.BindData()
         End If
@@ -90,7 +90,7 @@ Public Class GrowingSeasonDetailViewPresenter
     ''' <summary>
     ''' This is read from the system parameter service on every access, including each save.
     ''' </summary>
-    Public ReadOnly Property StateAbrreviation() As String
+    Public ReadOnly Property StateAbbreviation() As String
         Get
             Return _systemParmService.GetSystemParameter("System.StateAbbrev").CharacterValue
         End Get
@@ -128,10 +128,10 @@ Public Class GrowingSeasonDetailViewPresenter
                 ' Unchanged rows are removed before the translation, so only new or changed rows
                 ' are sent to the service.
                 _growingseasondetailEntity.RemoveUnchanged()
-                _growingSeasondetailService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_growingseasondetailEntity), StateAbrreviation)
+                _growingSeasondetailService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_growingseasondetailEntity), StateAbbreviation)
                 ' Reload after saving so the entity matches what was stored, including rows
                 ' removed above.
-                _growingseasondetailEntity = _translator.Translate(Of TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)(_growingSeasondetailService.GetFMGrowingSeason(StateAbrreviation))
+                _growingseasondetailEntity = _translator.Translate(Of TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)(_growingSeasondetailService.GetFMGrowingSeason(StateAbbreviation))
                 Dim cacheservice As TALMEBEX.CacheConfigController.Interface.Services.ICacheConfigService = WorkItem.Services.Get(Of TALMEBEX.CacheConfigController.Interface.Services.ICacheConfigService)(True)
                 ' The cache is refreshed only when something was actually saved.
                 cacheservice.UpdateFMGrowingSeason()

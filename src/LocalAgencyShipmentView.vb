@@ -113,7 +113,7 @@ Public Class LocalAgencyShipmentView
         End If
         MyBase.SetSecurity()
         Me.grdShipment.SetSecurity(_canAdd, _canEdit, _canDelete)
-        Me.ChekcCurrentGrowingSeason()
+        Me.CheckCurrentGrowingSeason()
         ' Every position change leaves the grid read-only until Edit is clicked.
         Me.MakeReadOnly(True)
 
@@ -213,7 +213,7 @@ Public Class LocalAgencyShipmentView
             Next
         End If
 
-        ChekcCurrentGrowingSeason()
+        CheckCurrentGrowingSeason()
         CheckAssignedQuantity()
     End Sub
 
@@ -294,7 +294,7 @@ Public Class LocalAgencyShipmentView
     Private Sub bsGrowingSeason_CurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles bsGrowingSeason.CurrentChanged
         _presenter.RecSelectorPos = Me.bsGrowingSeason.Position
     End Sub
-    Private Sub ChekcCurrentGrowingSeason()
+    Private Sub CheckCurrentGrowingSeason()
         If _canEdit Then
             If Not (CurrentBoundItem Is Nothing) Then
 

@@ -99,7 +99,7 @@ Public Class LocalAgencyShipmentViewPresenter
                 cfmgs.FilteredFMHeaderList.Clear()
             Next
         Else
-            Dim fmshipment As FMGrowingSeasonDatasetEntity = _shipmentService.GetFMGrowingSeason(StateAbrreviation)
+            Dim fmshipment As FMGrowingSeasonDatasetEntity = _shipmentService.GetFMGrowingSeason(StateAbbreviation)
             _shipmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(fmshipment)
             result = 0
         End If
@@ -141,7 +141,7 @@ Public Class LocalAgencyShipmentViewPresenter
         End Set
     End Property
 
-    Public ReadOnly Property StateAbrreviation() As String
+    Public ReadOnly Property StateAbbreviation() As String
         Get
             ' The parameter is read from the service on every access.
             Dim sysParmStateAbbrev As cSystemParameter = _systemParmService.GetSystemParameter("System.StateAbbrev")
@@ -243,9 +243,9 @@ Public Class LocalAgencyShipmentViewPresenter
             If _shipmentEntity.CheckIfSaveNeeded Then
                 ' Only changed rows are sent to the service.
                 _shipmentEntity.RemoveUnchanged()
-                _shipmentService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_shipmentEntity), StateAbrreviation)
+                _shipmentService.SaveFMGrowingSeason(_translator.Translate(Of FMGrowingSeasonDatasetEntity)(_shipmentEntity), StateAbbreviation)
                 ' The in-memory entity is replaced by what the service returns after saving.
-                _shipmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(_shipmentService.GetFMGrowingSeason(StateAbrreviation))
+                _shipmentEntity = _translator.Translate(Of cFMGrowingSeasonDatasetEntity)(_shipmentService.GetFMGrowingSeason(StateAbbreviation))
                 ' ''cache
                 WorkItem.Services.Get(Of ICacheConfigService)(True).UpdateFMGrowingSeason()
             End If
@@ -271,12 +271,12 @@ Public Class LocalAgencyShipmentViewPresenter
     Public Sub CalculateQtyShipped()
         Dim qtyBox As Decimal = 0
         Dim qtyBook As Decimal = 0
-        Dim iscalculeated As Boolean = False
+        Dim isCalculated As Boolean = False
         For Each fmGS As cFMGrowingSeason In _shipmentEntity.cFMGrowingSeasonList
             For Each fm As cFMAgencyGrowingSeasonHeader In fmGS.cFMAgencyGrowingSeasonHeaderList
                 qtyBook = 0
                 qtyBox = 0
-                iscalculeated = False
+                isCalculated = False
                 ' A header with no details gets no shipped count. One whose details all lack a
                 ' quantity keeps its previous value.
                 If fm.cFMAgencyGrowingSeasonDetailList.Count = 0 Then
@@ -290,7 +290,7 @@ Public Class LocalAgencyShipmentViewPresenter
                             ' books per box gives 20.
                             qtyBook = qtyBox * fmGS.BooksPerBoxNr
                             fm.ShippedBooksNr = Convert.ToInt32(qtyBook)
-                            iscalculeated = True
+                            isCalculated = True
                         End If
                     End If
                 Next
@@ -300,7 +300,7 @@ Public Class LocalAgencyShipmentViewPresenter
                             ' When a BOX quantity was counted, BOOK quantities are added to that
                             ' book total. For example, 20 books from boxes plus 3 loose books
                             ' gives 23.
-                            If iscalculeated Then
+                            If isCalculated Then
                                 qtyBox = fmDetail.Quantity.Value
                                 fm.ShippedBooksNr = Convert.ToInt32(CDec(fm.ShippedBooksNr) + qtyBox)
                             Else
