@@ -194,8 +194,8 @@ Partial Public Class EligibilityAssessmentView
             If Not CurrentBoundItem Is Nothing Then
                 Me.baseNavigatorUserControl.NavigatorDeleteIsEnabled = False
                 Me.baseNavigatorUserControl.NavigatorAddIsEnabled = False
-                Dim newlist As New ClientList(Of cFMGrowingSeason)
-                Dim allList As New ClientList(Of cFMGrowingSeason)
+                Dim activeList As New ClientList(Of cFMGrowingSeason)
+                Dim deactivatedList As New ClientList(Of cFMGrowingSeason)
                 Dim count As Integer = 0
                 Dim typeList As New List(Of String)
                 ' The current year is compared with each season's start date.
@@ -205,9 +205,9 @@ Partial Public Class EligibilityAssessmentView
                         count += 1
                         Select Case GrowingSeason.Status
                             Case "A"
-                                newlist.Add(GrowingSeason)
+                                activeList.Add(GrowingSeason)
                             Case "D"
-                                allList.Add(GrowingSeason)
+                                deactivatedList.Add(GrowingSeason)
                             Case Else
                         End Select
                     End If
@@ -219,9 +219,9 @@ Partial Public Class EligibilityAssessmentView
                     bsGrowingSeason.AllowNew = True
                 End If
                 If CurrentBoundItem.SeasonStartDt.Year = year Then
-                    ' count and allList include only seasons starting this year, so equality
+                    ' count and deactivatedList include only seasons starting this year, so equality
                     ' means every one of them has status "D".
-                    If allList.Count = count Then
+                    If deactivatedList.Count = count Then
                         baseNavigatorUserControl.NavigatorEditIsEnabled = True
                     Else
                         baseNavigatorUserControl.NavigatorEditIsEnabled = CurrentBoundItem.Status.Equals("A")
@@ -430,7 +430,7 @@ Partial Public Class EligibilityAssessmentView
             Dim i As Integer = 0
             Dim entcountyname As String = String.Empty
 
-            Dim clinicList As New ArrayList
+            Dim laIdList As New ArrayList
             Dim istoDisplay As Boolean = False
             Dim ffclinicnew As New ClientList(Of cFarmersMarketCount)
             For i = 0 To (CInt(countynameslist.Count()) - 1)
@@ -446,40 +446,40 @@ Partial Public Class EligibilityAssessmentView
                 ' FFLocalAgencyID, and clinics below by sorting on FFClinicID.
                 ffclinicnew.SortList("FFLocalAgencyID", System.ComponentModel.ListSortDirection.Ascending)
                 If (ffclinicnew.Count > 0) Then
-                    Dim doublefflocalagencyid As String = (ffclinicnew.Item(0).FFLocalAgencyID)
-                    clinicList = New ArrayList
+                    Dim currLaId As String = (ffclinicnew.Item(0).FFLocalAgencyID)
+                    laIdList = New ArrayList
                     istoDisplay = False
                     For Each ffclinic As cFarmersMarketCount In ffclinicnew
-                        If doublefflocalagencyid = ffclinic.FFLocalAgencyID Then
+                        If currLaId = ffclinic.FFLocalAgencyID Then
                             If istoDisplay = False Then
-                                clinicList.Add(doublefflocalagencyid)
+                                laIdList.Add(currLaId)
                                 istoDisplay = True
                             End If
                         Else
-                            doublefflocalagencyid = ffclinic.FFLocalAgencyID
-                            clinicList.Add(doublefflocalagencyid)
+                            currLaId = ffclinic.FFLocalAgencyID
+                            laIdList.Add(currLaId)
                         End If
                     Next
                     Dim j As Integer = 0
                     Dim FFClinicLevel As New ClientList(Of cFarmersMarketCount)
-                    Dim FFclinicId As Int16
+                    Dim ffAgencyId As Int16
                     Dim distinctffclinic As New ArrayList
                     Dim isToAdd As Boolean = False
 
-                    For j = 0 To (CInt(clinicList.Count()) - 1)
+                    For j = 0 To (CInt(laIdList.Count()) - 1)
                         Fmcount = New FMCount
-                        If clinicList.Count > 0 Then
+                        If laIdList.Count > 0 Then
                             ' The agency IDs come from FFLocalAgencyID. Assigning them to an
                             ' Int16 converts them, so they must be numeric and within Int16
                             ' range.
-                            FFclinicId = (clinicList.Item(j))
+                            ffAgencyId = (laIdList.Item(j))
                             LAFMCountlist = New ClientList(Of FMCount)
                             LAfmcount = New FMCountLA
-                            LAfmcount.LAName = GetLAName(FFclinicId, FMGrowingSeasonCount.cFarmersMarketCountList)
+                            LAfmcount.LAName = GetLAName(ffAgencyId, FMGrowingSeasonCount.cFarmersMarketCountList)
                         End If
 
                         Dim ffSearchList As New Hashtable
-                        ffSearchList.Add("FFLocalAgencyID", FFclinicId)
+                        ffSearchList.Add("FFLocalAgencyID", ffAgencyId)
                         ffclinicnew.FindIntheList(ffSearchList, FFClinicLevel)
                         FFClinicLevel.SortList("FFClinicID", System.ComponentModel.ListSortDirection.Ascending)
                         If FFClinicLevel.Count > 0 Then

@@ -103,18 +103,18 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
         Dim countylist As New ArrayList
         Dim countyname As String
         Dim countyfound As Boolean = False
-        Dim fmsql As cFarmerMarketCountDatasetEntity
+        Dim fmCountDataset As cFarmerMarketCountDatasetEntity
         Dim newcountylist As New ClientList(Of FMCount)
-        fmsql = _presenter.FMGrowingseasoncount
+        fmCountDataset = _presenter.FMGrowingseasoncount
         ' With no count rows nothing is grouped. Both grids then bind to empty lists and the
         ' report still prints.
-        If (Not fmsql Is Nothing AndAlso fmsql.cFarmersMarketCountList.Count > 0) Then
+        If (Not fmCountDataset Is Nothing AndAlso fmCountDataset.cFarmersMarketCountList.Count > 0) Then
             ' Sorting by county name makes the rows of one county adjacent. The loop below adds a
             ' name to countylist only when it differs from the previous row's, so without this
             ' sort a county split into several runs would be listed and totalled more than once.
-            fmsql.cFarmersMarketCountList.SortList("CountyName", ComponentModel.ListSortDirection.Ascending)
-            countyname = fmsql.cFarmersMarketCountList(0).CountyName
-            For Each item As cFarmersMarketCount In fmsql.cFarmersMarketCountList
+            fmCountDataset.cFarmersMarketCountList.SortList("CountyName", ComponentModel.ListSortDirection.Ascending)
+            countyname = fmCountDataset.cFarmersMarketCountList(0).CountyName
+            For Each item As cFarmersMarketCount In fmCountDataset.cFarmersMarketCountList
                 If countyname = item.CountyName Then
                     If Not countyfound Then
                         countylist.Add(countyname)
@@ -134,29 +134,29 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
             For j = 0 To countylist.Count - 1
                 newcountylist = New ClientList(Of FMCount)
                 newFmCount = New FMCount
-                If fmsql.cFarmersMarketCountList.Count > 0 Then
+                If fmCountDataset.cFarmersMarketCountList.Count > 0 Then
                     countyinner = countylist(j)
                 End If
                 Dim findCounty As New Hashtable
                 findCounty.Add("CountyName", countyinner)
-                fmsql.cFarmersMarketCountList.FindIntheList(findCounty, fmClinicList)
+                fmCountDataset.cFarmersMarketCountList.FindIntheList(findCounty, fmClinicList)
                 ' This sort keeps each agency's rows adjacent, because the distinct-ID loop below
                 ' only sees a new agency when the ID changes from the previous row.
                 fmClinicList.SortList("FFLocalAgencyID", ComponentModel.ListSortDirection.Ascending)
 
                 If fmClinicList.Count > 0 Then
-                    Dim Laname As String = CType(CType(fmClinicList.Item(0), cFarmersMarketCount).FFLocalAgencyID, String)
+                    Dim currLaId As String = CType(CType(fmClinicList.Item(0), cFarmersMarketCount).FFLocalAgencyID, String)
                     laIDfound = False
                     laID = New ArrayList
                     For Each item As cFarmersMarketCount In fmClinicList
-                        If Laname = item.FFLocalAgencyID Then
+                        If currLaId = item.FFLocalAgencyID Then
                             If Not laIDfound Then
-                                laID.Add(Laname)
+                                laID.Add(currLaId)
                                 laIDfound = True
                             End If
                         Else
-                            Laname = CType(item.FFLocalAgencyID, String)
-                            laID.Add(Laname)
+                            currLaId = CType(item.FFLocalAgencyID, String)
+                            laID.Add(currLaId)
                         End If
                     Next
                     Dim i As Integer = 0
@@ -170,7 +170,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                             agencyid = laID(i)
                             clinicList = New ClientList(Of FMCount)
                             newLaFmCount = New FMCountLA
-                            newLaFmCount.LAName = GetLAName(agencyid, fmsql.cFarmersMarketCountList)
+                            newLaFmCount.LAName = GetLAName(agencyid, fmCountDataset.cFarmersMarketCountList)
                         End If
                         Dim findLA As New Hashtable
                         findLA.Add("FFLocalAgencyID", agencyid)
@@ -530,11 +530,11 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 End If
             Next
             newFmCount.I9to12 = clinictotal
-            Dim County As Integer
+            Dim total As Integer
             For Each fm As FMCount In fmcountlist
-                County = County + CInt(fm.Pregnant) + CInt(fm.Bf) + CInt(fm.NotBf) + CInt(fm.I6to8) + CInt(fm.I9to12) + CInt(fm.Child12to17) + CInt(fm.Child18to23) + CInt(fm.Child24to35) + CInt(fm.Child36to47) + CInt(fm.Child48to60)
+                total = total + CInt(fm.Pregnant) + CInt(fm.Bf) + CInt(fm.NotBf) + CInt(fm.I6to8) + CInt(fm.I9to12) + CInt(fm.Child12to17) + CInt(fm.Child18to23) + CInt(fm.Child24to35) + CInt(fm.Child36to47) + CInt(fm.Child48to60)
             Next
-            newFmCount.Total = County
+            newFmCount.Total = total
         End If
         Return newFmCount
     End Function

@@ -300,23 +300,23 @@ Public Class LocalAgencyShipmentView
 
                 Me.baseNavigatorUserControl.NavigatorDeleteIsEnabled = False
                 Me.baseNavigatorUserControl.NavigatorAddIsEnabled = False
-                Dim grseasonslist As New ClientList(Of cFMGrowingSeason)
-                Dim completedgrowingseason As New ClientList(Of cFMGrowingSeason)
-                Dim completedgseason As Integer = 0
+                Dim activeList As New ClientList(Of cFMGrowingSeason)
+                Dim deactivatedList As New ClientList(Of cFMGrowingSeason)
+                Dim seasonCount As Integer = 0
                 Dim baselist As New List(Of String)
-                Dim yearfromDB As Integer = System.DateTime.Now.Year
+                Dim currentYear As Integer = System.DateTime.Now.Year
 
                 ' Counts every season starting in the current year. If all of them have status
                 ' "D", the current one stays editable; otherwise only a status "A" season can be
                 ' edited.
                 For Each gr As cFMGrowingSeason In _presenter.data.cFMGrowingSeasonList
-                    If gr.SeasonStartDt.Year.Equals(yearfromDB) Then
-                        completedgseason += 1
+                    If gr.SeasonStartDt.Year.Equals(currentYear) Then
+                        seasonCount += 1
                         Select Case gr.Status
                             Case "A"
-                                grseasonslist.Add(gr)
+                                activeList.Add(gr)
                             Case "D"
-                                completedgrowingseason.Add(gr)
+                                deactivatedList.Add(gr)
                         End Select
 
                     End If
@@ -329,8 +329,8 @@ Public Class LocalAgencyShipmentView
                 End If
 
                 ' Seasons from any other year are never editable.
-                If CurrentBoundItem.SeasonStartDt.Year = yearfromDB Then
-                    If completedgrowingseason.Count = completedgseason Then
+                If CurrentBoundItem.SeasonStartDt.Year = currentYear Then
+                    If deactivatedList.Count = seasonCount Then
                         Me.baseNavigatorUserControl.NavigatorEditIsEnabled = True
                     Else
                         Me.baseNavigatorUserControl.NavigatorEditIsEnabled = CurrentBoundItem.Status.Equals("A")
@@ -500,7 +500,7 @@ Public Class LocalAgencyShipmentView
     End Sub
 
 
-    Private Sub bsFmGrowingSeasonHeader_PositionChanged1(ByVal sender As Object, ByVal e As System.EventArgs) Handles bsFmGrowingSeasonHeader.PositionChanged
+    Private Sub bsFmGrowingSeasonHeader_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles bsFmGrowingSeasonHeader.PositionChanged
         CheckAssignedQuantity()
 
         If Not (CurrentBoundHeaderItem Is Nothing) AndAlso Me.cboLocalAgency.Items.Count > 0 Then

@@ -516,7 +516,7 @@ Public Class LocalAgencyShipmentViewPresenter
 
         View.SetFocus()
         Dim result As Boolean = True
-        Dim isEmpty As Boolean = False
+        Dim hasChanges As Boolean = False
 
         ' On a normal close the stored dataset is dropped, so the next open reloads from the
         ' service.
@@ -525,13 +525,13 @@ Public Class LocalAgencyShipmentViewPresenter
             For Each fmShipment As cFMGrowingSeason In _shipmentEntity.cFMGrowingSeasonList
                 ' A changed season, or any new or changed detail, counts as unsaved work.
                 If DirectCast(fmShipment, cWICBusinessObject).isChanged Then
-                    isEmpty = True
+                    hasChanges = True
                     Exit For
                 End If
                 For Each fmHeader As cFMAgencyGrowingSeasonHeader In fmShipment.cFMAgencyGrowingSeasonHeaderList
                     For Each fmDetail As cFMAgencyGrowingSeasonDetail In fmHeader.cFMAgencyGrowingSeasonDetailList
                         If (DirectCast(fmDetail, cWICBusinessObject).isNew) Or (DirectCast(fmDetail, cWICBusinessObject).isChanged) Then
-                            isEmpty = True
+                            hasChanges = True
                             Exit For
                         End If
                     Next
@@ -539,7 +539,7 @@ Public Class LocalAgencyShipmentViewPresenter
             Next
             ' Yes closes only if Save succeeds, No closes without saving, and Cancel keeps the
             ' view open.
-            If isEmpty Then
+            If hasChanges Then
 
                 Dim msgresult As DialogResult = MessageBox.Show(WorkItem.Services.Get(Of IErrorMessageService)(True).GetErrorMessage(9041).PublicErrorDc, "Save Confirmation", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Select Case msgresult
