@@ -23,7 +23,7 @@ Partial Public Class EligibilityAssessmentView
     Public WriteOnly Property Presenter() As EligibilityAssessmentViewPresenter
         Set(ByVal Value As EligibilityAssessmentViewPresenter)
             _presenter = Value
-            _presenter.View = CType(Me, IEligibilityAssessmentView)
+            _presenter.View = Me
         End Set
     End Property
 
@@ -197,7 +197,6 @@ Partial Public Class EligibilityAssessmentView
                 Dim activeList As New ClientList(Of cFMGrowingSeason)
                 Dim deactivatedList As New ClientList(Of cFMGrowingSeason)
                 Dim count As Integer = 0
-                Dim typeList As New List(Of String)
                 ' The current year is compared with each season's start date.
                 Dim year As Integer = DateTime.Now.Year
                 For Each GrowingSeason As cFMGrowingSeason In _presenter.data.cFMGrowingSeasonList
@@ -274,7 +273,7 @@ Partial Public Class EligibilityAssessmentView
                 CurrentBoundItemBudgetAmount = CDec(CurrentBoundItem.BudgetAmt)
             End If
 
-            CurrentBoundItem.EstimatedDt = CType(DateTime.Now, Date)
+            CurrentBoundItem.EstimatedDt = DateTime.Now
             ' ReadValue makes the label re-read the bound property, so it shows the value just
             ' assigned in code.
             CType(lblAssessmentDate.DataBindings(0), TALMEBEX.Infrastructure.Control.WicBinding).ReadValue()
@@ -323,8 +322,7 @@ Partial Public Class EligibilityAssessmentView
                 Dim TotEstAmount As Decimal = EstimatedParticipantRedeem * pricePerCheck
                 Dim perbook As Decimal
                 perbook = CurrentBoundItem.ChecksPerBookNr
-                Dim TotEstAmount1 As Decimal = TotEstAmount * perbook
-                estAmt = TotEstAmount1
+                estAmt = TotEstAmount * perbook
                 ' Only the stored value is capped at 99,999,999.99. The function still returns
                 ' the uncapped product, so the budget check in btnAssessEligibility_Click
                 ' compares against the full amount.
@@ -433,7 +431,7 @@ Partial Public Class EligibilityAssessmentView
             Dim laIdList As New ArrayList
             Dim istoDisplay As Boolean = False
             Dim ffclinicnew As New ClientList(Of cFarmersMarketCount)
-            For i = 0 To (CInt(countynameslist.Count()) - 1)
+            For i = 0 To countynameslist.Count - 1
                 countyList = New ClientList(Of FMCount)
                 Fmcount = New FMCount
                 If FMGrowingSeasonCount.cFarmersMarketCountList.Count > 0 Then
@@ -466,7 +464,7 @@ Partial Public Class EligibilityAssessmentView
                     Dim distinctffclinic As New ArrayList
                     Dim isToAdd As Boolean = False
 
-                    For j = 0 To (CInt(laIdList.Count()) - 1)
+                    For j = 0 To laIdList.Count - 1
                         Fmcount = New FMCount
                         If laIdList.Count > 0 Then
                             ' The agency IDs come from FFLocalAgencyID. Assigning them to an
@@ -506,7 +504,7 @@ Partial Public Class EligibilityAssessmentView
                             Dim value As Integer
                             Dim FMCLinLevellist As New ClientList(Of cFarmersMarketCount)
 
-                            For k = 0 To (CInt(distinctffclinic.Count()) - 1)
+                            For k = 0 To distinctffclinic.Count - 1
                                 Fmcount = New FMCount
                                 If FFClinicLevel.Count > 0 Then
                                     value = (distinctffclinic.Item(k))
@@ -530,7 +528,7 @@ Partial Public Class EligibilityAssessmentView
                                     clinicTotal = 0
                                 End If
                             Next
-                            Dim recfm As New FMCount
+                            Dim recfm As FMCount
                             ' The agency's eligible count is the Total of a summary over the
                             ' clinic rows collected for that agency.
                             recfm = CreateTotalCount(Fmcount, LAFMCountlist)
@@ -570,7 +568,7 @@ Partial Public Class EligibilityAssessmentView
             If falinc.LAName <> entLA Then
 
                 entLA = falinc.LAName
-                Dim tmpnewLaFmCountList As New ClientList(Of FMCountLA)
+                Dim tmpnewLaFmCountList As ClientList(Of FMCountLA)
 
                 Dim selecthash As New Hashtable
                 selecthash.Add("LAName", falinc.LAName)
@@ -590,7 +588,6 @@ Partial Public Class EligibilityAssessmentView
         bsFMCountLA.DataSource = mergedLaFmCountList
 
 
-        Dim vPrintPreviewDialog As New PrintPreviewDialog
         ' Page state is reset before each print. BeginPrint then makes the first page the
         ' inputs page.
         nPageNo = 1
@@ -601,10 +598,8 @@ Partial Public Class EligibilityAssessmentView
 
         Me._currentIndex = 0
 
-        vPrintPreviewDialog.Document = _printDocument
         _printDocument.DefaultPageSettings.Landscape = True
-        ' Print sends the document straight to the printer; the preview dialog only holds a
-        ' reference to it.
+        ' Print sends the document straight to the printer.
         _printDocument.Print()
     End Sub
 
@@ -613,7 +608,7 @@ Partial Public Class EligibilityAssessmentView
 
             ' The process date and flag are set on the season before the presenter validates
             ' the assignment.
-            CurrentBoundItem.ProcessDt = CType(DateTime.Now, Date)
+            CurrentBoundItem.ProcessDt = DateTime.Now
             CurrentBoundItem.ProcessIn = True
             CType(lblProcessDate.DataBindings(0), TALMEBEX.Infrastructure.Control.WicBinding).ReadValue()
             _presenter.ValidateAssignParticipant()
@@ -685,7 +680,7 @@ Partial Public Class EligibilityAssessmentView
     ''' list is empty or has no match.
     ''' </summary>
     Public Function GetLAName(ByVal ffid As Int16, ByVal list As ClientList(Of cFarmersMarketCount)) As String
-        Dim laEntity As New cFarmersMarketCount
+        Dim laEntity As cFarmersMarketCount
         Dim laname As String = String.Empty
 
         If (list.Count > 0) Then
@@ -1369,7 +1364,7 @@ Partial Public Class EligibilityAssessmentView
     Private Function CalculateTotPage() As String
         Dim totpage As Integer = 0
         totpage = 1
-        totpage = totpage + CInt(newFmcountList.Count() \ 8)
+        totpage = totpage + newFmcountList.Count \ 8
         If newFmcountList.Count Mod 8 > 0 Then
             totpage = totpage + 1
         End If
@@ -1377,7 +1372,7 @@ Partial Public Class EligibilityAssessmentView
         If newLaFmCountList.Count > 12 Then
             Dim Laexcess As Integer = newLaFmCountList.Count - 12
             If Laexcess > 0 Then
-                totpage = totpage + CInt(Laexcess \ 17)
+                totpage = totpage + Laexcess \ 17
                 If Laexcess Mod 17 > 0 Then
                     totpage = totpage + 1
                 End If

@@ -105,8 +105,7 @@ Public Class EligibilityAssessmentViewPresenter
         ' survive reopening the view. If no dataset is stored, the data is reloaded from the
         ' service.
         If WorkItem.State.Item("FarmersMarketDatasetEntity") IsNot Nothing Then
-            Dim eligEntity As cFMGrowingSeasonDatasetEntity = DirectCast(WorkItem.State.Item("FarmersMarketDatasetEntity"), cFMGrowingSeasonDatasetEntity)
-            _eligibilityAssessmentEntity = eligEntity
+            _eligibilityAssessmentEntity = DirectCast(WorkItem.State.Item("FarmersMarketDatasetEntity"), cFMGrowingSeasonDatasetEntity)
 
             ' CheckAndSave writes RecSelectorPos into this same slot, and it is read back as
             ' Int32. View.BindData() further down also runs on this path.
@@ -360,8 +359,7 @@ Public Class EligibilityAssessmentViewPresenter
         Dim errorMessage As cErrorMessage = errorService.GetErrorMessage(9041)
         ' Only Yes returns True. No and Cancel both return False, so callers cannot tell them
         ' apart.
-        Dim result As Boolean = MessageBox.Show(errorMessage.PublicErrorDc, "Save Confirmation", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question).Equals(Windows.Forms.DialogResult.Yes)
-        Return result
+        Return MessageBox.Show(errorMessage.PublicErrorDc, "Save Confirmation", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question).Equals(Windows.Forms.DialogResult.Yes)
     End Function
     ''' <summary>
     ''' Sums PartCount over count rows whose county is in the season's county list and whose

@@ -145,7 +145,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 fmClinicList.SortList("FFLocalAgencyID", ComponentModel.ListSortDirection.Ascending)
 
                 If fmClinicList.Count > 0 Then
-                    Dim currLaId As String = CType(CType(fmClinicList.Item(0), cFarmersMarketCount).FFLocalAgencyID, String)
+                    Dim currLaId As String = CType(fmClinicList.Item(0).FFLocalAgencyID, String)
                     laIDfound = False
                     laID = New ArrayList
                     For Each item As cFarmersMarketCount In fmClinicList
@@ -231,7 +231,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                                 End If
 
                             Next
-                            Dim agencyTotal As New FMCount
+                            Dim agencyTotal As FMCount
                             agencyTotal = CreateTotalCount(newFmCount, clinicList)
                             ' An agency's eligible participants are the sum of its clinic rows'
                             ' totals.
@@ -259,11 +259,9 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
 
         ' The page counters are reset before Print because the PrintPage handler resumes from them
         ' on every call. Print sends the document to the printer.
-        Dim ppvw As New PrintPreviewDialog
         nPageNo = 1
         _currfive = 0
         _currentIndex = 0
-        ppvw.Document = _printDocument
         _printDocument.Print()
 
     End Sub
@@ -274,7 +272,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
     ''' when the list is empty or has no match.
     ''' </summary>
     Function GetLAName(ByVal ffid As Int16, ByVal list As ClientList(Of cFarmersMarketCount)) As String
-        Dim lacount As New cFarmersMarketCount
+        Dim lacount As cFarmersMarketCount
         Dim laname As String = String.Empty
         If list.Count > 0 Then
             Dim findDict As New Hashtable
@@ -716,7 +714,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 If nPageNo = 1 Then
                     For Each oColumn As DataGridViewColumn In grdFM.Columns
                         If oColumn.Visible Then
-                            Dim rowSize As DataGridViewRow
                             Dim columnappend As Integer = 0
                             Dim visibleut As Decimal = grdFM.Columns.Count - columnappend
                             Dim fontput As Decimal = 20
@@ -736,7 +733,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 End If
                 Dim strTmp As Int16
                 While nRowPos <= grdFM.Rows.Count - 1
-                    Dim oRow As DataGridViewRow = CType(grdFM.Rows.Item(nRowPos), DataGridViewRow)
+                    Dim oRow As DataGridViewRow = grdFM.Rows.Item(nRowPos)
                     ' A page holds rows until the next one would reach 650 points, about 9 inches.
                     ' For yT 620 and row height 38, 658 >= 650 breaks the page. The row at nRowPos
                     ' is not consumed, so the next page starts with it, and the header is redrawn
@@ -762,8 +759,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         If NewPage Then
                             'Draw Header
 
-                            Dim nHeight As Int16
-                            Dim nWidth, nTempWidth As Int16
                             Dim TBounds As Rectangle = New Rectangle(e.MarginBounds.Left + 50, _
                                 e.MarginBounds.Top + 100, oX, 30)
                             Dim nIndex As Int16 = 0
@@ -895,10 +890,9 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         End If
                     Next
                 End If
-                Dim fstrTmp As Int32
                 Dim fAssess As Integer = 0
                 While nRowPosf <= grdFMLACount.Rows.Count - 1
-                    Dim oRow As DataGridViewRow = CType(grdFMLACount.Rows.Item(nRowPosf), DataGridViewRow)
+                    Dim oRow As DataGridViewRow = grdFMLACount.Rows.Item(nRowPosf)
                     ' This uses the same 650-point limit as the county grid, with nHeaderHeight as
                     ' the row height.
                     If yfT + nHeaderHeight >= 650 Then

@@ -250,7 +250,6 @@ Public Class GrowingSeasonDetailView
                 Dim aUpdatableGS As New ClientList(Of cFMGrowingSeason)
                 Dim aNonUpdatableGS As New ClientList(Of cFMGrowingSeason)
                 Dim aCounter As Integer = 0
-                Dim aCharList As New List(Of String)
                 Dim aYear As Integer
                 aYear = DateTime.Now.Year
                 For Each aGrowingseason As cFMGrowingSeason In _presenter.data.cFMGrowingSeasonList
@@ -353,8 +352,7 @@ Public Class GrowingSeasonDetailView
 
 
     Private Function ValidateData() As Boolean
-        Dim mybo As Boolean = _presenter.Validate(Me.CurrentBoundItem)
-        Return mybo
+        Return _presenter.Validate(Me.CurrentBoundItem)
     End Function
 
     Private Sub bsGrowingSeason_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles bsGrowingSeason.PositionChanged

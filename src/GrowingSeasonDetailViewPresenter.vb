@@ -107,7 +107,6 @@ Public Class GrowingSeasonDetailViewPresenter
 
     Protected Overrides Function Save() As Boolean
         MyBase.View.SetFocus()
-        Dim bResult As Boolean = True
 
 
         If _strErrormsg Is Nothing Then
@@ -145,7 +144,7 @@ Public Class GrowingSeasonDetailViewPresenter
                 MyBase.View.BindData(currentFMGrowingSeason.ID)
             End If
         End If
-        Return bResult
+        Return True
     End Function
 
 

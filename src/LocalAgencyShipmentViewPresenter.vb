@@ -508,8 +508,7 @@ Public Class LocalAgencyShipmentViewPresenter
         Dim myErrorMessage As cErrorMessage = myErrorMessageService.GetErrorMessage(9040)
         ' Message 9040 is formatted with the entity name shown to the user.
         myErrorMessage.PublicErrorDc = String.Format(myErrorMessage.PublicErrorDc, "Local Agency Shipment")
-        Dim msgresult As Boolean = MessageBox.Show(myErrorMessage.PublicErrorDc, "Delete Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question).Equals(DialogResult.Yes)
-        Return msgresult
+        Return MessageBox.Show(myErrorMessage.PublicErrorDc, "Delete Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question).Equals(DialogResult.Yes)
     End Function
 
    Private Function CheckAndSave() As Boolean
@@ -524,13 +523,13 @@ Public Class LocalAgencyShipmentViewPresenter
             WorkItem.State.Remove("FarmersMarketDatasetEntity")
             For Each fmShipment As cFMGrowingSeason In _shipmentEntity.cFMGrowingSeasonList
                 ' A changed season, or any new or changed detail, counts as unsaved work.
-                If DirectCast(fmShipment, cWICBusinessObject).isChanged Then
+                If fmShipment.isChanged Then
                     hasChanges = True
                     Exit For
                 End If
                 For Each fmHeader As cFMAgencyGrowingSeasonHeader In fmShipment.cFMAgencyGrowingSeasonHeaderList
                     For Each fmDetail As cFMAgencyGrowingSeasonDetail In fmHeader.cFMAgencyGrowingSeasonDetailList
-                        If (DirectCast(fmDetail, cWICBusinessObject).isNew) Or (DirectCast(fmDetail, cWICBusinessObject).isChanged) Then
+                        If fmDetail.isNew Or fmDetail.isChanged Then
                             hasChanges = True
                             Exit For
                         End If
@@ -541,8 +540,7 @@ Public Class LocalAgencyShipmentViewPresenter
             ' view open.
             If hasChanges Then
 
-                Dim msgresult As DialogResult = MessageBox.Show(WorkItem.Services.Get(Of IErrorMessageService)(True).GetErrorMessage(9041).PublicErrorDc, "Save Confirmation", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
-                Select Case msgresult
+                Select Case MessageBox.Show(WorkItem.Services.Get(Of IErrorMessageService)(True).GetErrorMessage(9041).PublicErrorDc, "Save Confirmation", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     Case DialogResult.Yes
                         result = Save()
                     Case DialogResult.No
