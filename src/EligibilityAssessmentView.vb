@@ -626,9 +626,9 @@ Partial Public Class EligibilityAssessmentView
         hashparameters.Add("CountyNumber", myCountylist.County_Loc_Num.Value)
         CurrentBoundItem.cFMGrowingSeasonCountyList.FindFirstInTheList(hashparameters, fmCntyGrowingSeason)
         ' ItemCheck fires before the box changes state, so e.NewValue is the state being
-        ' entered, and 0 is Unchecked. Unchecking moves the saved county row to the deleted
+        ' entered. Unchecking moves the saved county row to the deleted
         ' list, where btnPrintAssessment_Click counts it as a pending change.
-        If e.NewValue = 0 AndAlso Not fmCntyGrowingSeason Is Nothing Then
+        If e.NewValue = CheckState.Unchecked AndAlso Not fmCntyGrowingSeason Is Nothing Then
             ' no selection
             CurrentBoundItem.cFMGrowingSeasonCountyDeletedList.Add(fmCntyGrowingSeason)
             CurrentBoundItem.cFMGrowingSeasonCountyList.Remove(fmCntyGrowingSeason)

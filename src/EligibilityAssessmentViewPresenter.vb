@@ -109,7 +109,7 @@ Public Class EligibilityAssessmentViewPresenter
 
             ' CheckAndSave writes RecSelectorPos into this same slot, and it is read back as
             ' Int32. View.BindData() further down also runs on this path.
-            Dim activeIndex As Integer = CType(WorkItem.State.Item(0), Int32)
+            Dim activeIndex As Integer = CType(WorkItem.State.Item(CStr(SCREENACTIONS.NONE)), Int32)
 
             ' Display the data
             View.BindData(activeIndex)
@@ -536,7 +536,7 @@ Public Class EligibilityAssessmentViewPresenter
             If _strErrormsg.Length <= 0 Then
                 ' Stores the dataset and the record position so OnViewReady restores them.
                 WorkItem.State.Item("FarmersMarketDatasetEntity") = _eligibilityAssessmentEntity
-                WorkItem.State.Item(0) = RecSelectorPos
+                WorkItem.State.Item(CStr(SCREENACTIONS.NONE)) = RecSelectorPos
             Else
                 MessageBox.Show(_strErrormsg.ToString, "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 response = False

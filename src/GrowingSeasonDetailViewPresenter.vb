@@ -63,10 +63,10 @@ Public Class GrowingSeasonDetailViewPresenter
         ' instead of being reloaded, so pending edits survive.
         If Not (WorkItem.State("FarmersMarketDatasetEntity") Is Nothing) Then
             _growingseasondetailEntity = CType(WorkItem.State("FarmersMarketDatasetEntity"), TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)
-            ' Key "0" holds the record selector position that CheckAndSave stored before a market
-            ' change, so the same row is selected again.
-            Dim id As Integer = CType(WorkItem.State(CStr(0)), Integer)
-            MyBase.View.BindData(id)
+            ' The SCREENACTIONS.NONE key holds the record selector position that CheckAndSave
+            ' stored before a market change, so the same row is selected again.
+            Dim position As Integer = CType(WorkItem.State(CStr(SCREENACTIONS.NONE)), Integer)
+            MyBase.View.BindData(position)
         Else
             Dim entity As FMGrowingSeasonDatasetEntity = _growingSeasondetailService.GetFMGrowingSeason(StateAbbreviation)
             _growingseasondetailEntity = _translator.Translate(Of TALMEBEX.SystemAdminClinicServices.GrowingSeasonDetail.Interface.BusinessEntities.cFMGrowingSeasonDatasetEntity)(entity)
@@ -218,7 +218,7 @@ Public Class GrowingSeasonDetailViewPresenter
             Else
                 ' These values are read back by OnViewReady when the view opens for the new
                 ' market.
-                WorkItem.State(CStr(0)) = RecSelectorPos
+                WorkItem.State(CStr(SCREENACTIONS.NONE)) = RecSelectorPos
                 WorkItem.State("FarmersMarketDatasetEntity") = _growingseasondetailEntity
 
             End If
