@@ -988,7 +988,6 @@ Partial Public Class EligibilityAssessmentView
 
         Dim basicprint As New Font("Arial", 10, FontStyle.Regular)
         Dim basicfont As New Font("Tahoma", 10, FontStyle.Bold)
-        Dim newfont As New Font("Arial", 12, FontStyle.Regular)
         Dim bodyfont As New Font("Arial", 11, FontStyle.Bold)
         Dim titlefont As New Font("Arial", 12, FontStyle.Bold)
         ' MarginBounds is in hundredths of an inch, so dividing by 100 gives inches for the
@@ -996,8 +995,6 @@ Partial Public Class EligibilityAssessmentView
         ' 50, rowleft is 0.5 in, or 36 pt.
         Dim rowtop As Single = CSng(e.MarginBounds.Top / 100)
         Dim rowleft As Single = CSng(e.MarginBounds.Left / 100)
-        Dim rowbottom As Single = CSng(e.MarginBounds.Bottom / 100)
-        Dim rowright As Single = CSng(e.MarginBounds.Right / 100)
         Dim logoheight As Single = 0.75
         Dim logowidth As Single = 0.75
         Dim logopage1 As Single = 1.0

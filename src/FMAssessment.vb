@@ -595,29 +595,22 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
         'Declare varialbes for this subrutine
         Dim tfont As New Font("Arial", 10, FontStyle.Regular)
         Dim tfontHeader As New Font("Tahoma", 10, FontStyle.Bold)
-        Dim tfontTotal As New Font("Arial", 12, FontStyle.Regular)
         Dim tfontheadinge As New Font("Arial", 11, FontStyle.Bold)
         Dim tfontmainHeader As New Font("Arial", 12, FontStyle.Bold)
 
         Dim cpy As Single
         Dim yCord As Single
         Dim xCord As Single
-        Dim xCord1 As Single
-        Dim xCord2 As Single
         Dim xCord3 As Single
 
         yCord = (e.MarginBounds.Top / 100)
         xCord = e.MarginBounds.Left / 100
-        xCord1 = e.MarginBounds.Bottom / 100
-        xCord2 = e.MarginBounds.Right / 100
         xCord3 = 0.75
-        Dim cordy As Single = 2
         Dim cordx As Single = 0.5
         Dim legheight As Single = 2.0
         Dim legwidth As Single = 1
         ' With a 9.5-inch margin height, footheight1 is 10.0 and footcordy 9.5 inches. The footer
         ' image is drawn 2 by 0.5 inches at x 3.
-        Dim footheight As Single = yCord + e.MarginBounds.Height / 100 - 1
         Dim footheight1 As Single = (e.MarginBounds.Height / 100) + 0.5
         Dim footcordx As Single = 3
         Dim footcordy As Single = footheight1 - 0.5
@@ -710,19 +703,14 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 ' starts 10 points left of the margin.
                 Dim yT As Int16 = cpy * 72
                 Dim XT As Int16 = xCord * 72 - 10
-                Dim oX As Int32 = 0
                 If nPageNo = 1 Then
                     For Each oColumn As DataGridViewColumn In grdFM.Columns
                         If oColumn.Visible Then
-                            Dim columnappend As Integer = 0
-                            Dim visibleut As Decimal = grdFM.Columns.Count - columnappend
-                            Dim fontput As Decimal = 20
                             Dim oWidth As Int16
                             ' Every visible column gets a fixed 59-point width and rows are 38
                             ' points high, whatever the on-screen widths are. Nine columns make
                             ' the grid 531 points wide.
                             oWidth = 59
-                            oX += oWidth
                             iVal = 38
                             SStrCol.Add(XT)
                             SnCol.Add(oWidth)
@@ -731,7 +719,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         End If
                     Next
                 End If
-                Dim strTmp As Int16
                 While nRowPos <= grdFM.Rows.Count - 1
                     Dim oRow As DataGridViewRow = grdFM.Rows.Item(nRowPos)
                     ' A page holds rows until the next one would reach 650 points, about 9 inches.
@@ -740,10 +727,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                     ' because NewPage is set.
                     If yT + iVal >= 650 Then
                         'Print new page 
-                        'Continued reports are "MORE..."
-
-                        Dim strContinue As String = "MORE..."
-
                         NewPage = True
                         nPageNo += 1
                         cpy = 0
@@ -759,8 +742,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         If NewPage Then
                             'Draw Header
 
-                            Dim TBounds As Rectangle = New Rectangle(e.MarginBounds.Left + 50, _
-                                e.MarginBounds.Top + 100, oX, 30)
                             Dim nIndex As Int16 = 0
                             For Each oColumn As DataGridViewColumn In grdFM.Columns
                                 If oColumn.Visible Then
@@ -802,7 +783,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                             End If
                         Next
                         nRowPos += 1
-                        strTmp += 1
                     End If
 
                 End While
@@ -862,22 +842,15 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 Static nHeaderHeight As Int16
                 Dim yfT As Int16 = cpy * 72
                 Dim xfT As Int16 = xCord * 72
-                Dim ftot As Int32 = 0
                 If nPageNo >= 2 Then
                     For Each oColumn As DataGridViewColumn In grdFMLACount.Columns
                         If oColumn.Visible Then
-                            Dim temp As Integer = 0
-                            For Each oColumn_tmp As DataGridViewColumn In grdFMLACount.Columns
-                                If oColumn_tmp.Visible = False Then temp += 1
-                            Next oColumn_tmp
-                            Dim visiblecol As Decimal = grdFMLACount.Columns.Count - temp
                             Dim Pointsize As Decimal = 20
                             ' The expression reduces to column width times MarginBounds.Width
                             ' divided by nTotalWidth, minus 20. nTotalWidth is grdFM's visible
                             ' width, not this grid's. For a 360 column, a 725 margin width and a
                             ' 900 grid width, this gives 290 - 20 = 270.
                             Dim oWidth As Int16 = Math.Floor(oColumn.Width / nTotalWidth * nTotalWidth * (e.MarginBounds.Width / nTotalWidth)) - Convert.ToDouble(Pointsize)
-                            ftot += oWidth
                             ' Mono's column InheritedStyle leaves out the grid's font, so it is read from the grid.
                             Dim headerHeight As Single = e.Graphics.MeasureString(oColumn.HeaderText, _
                                 grdFMLACount.DefaultCellStyle.Font, _
@@ -890,15 +863,12 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                         End If
                     Next
                 End If
-                Dim fAssess As Integer = 0
                 While nRowPosf <= grdFMLACount.Rows.Count - 1
                     Dim oRow As DataGridViewRow = grdFMLACount.Rows.Item(nRowPosf)
                     ' This uses the same 650-point limit as the county grid, with nHeaderHeight as
                     ' the row height.
                     If yfT + nHeaderHeight >= 650 Then
                         'Print new page 
-                        'Continued reports are "MORE..."
-                        Dim strContinue As String = "MORE..."
                         NewPage = True
                         nPageNo += 1
                         e.HasMorePages = True
@@ -909,7 +879,6 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                     Else
                         If NewPage Then
                             'Draw Header
-                            Dim TBoundsf As Rectangle = New Rectangle(e.MarginBounds.Left + 50, e.MarginBounds.Top + 100, ftot, 30)
                             ' The header text is drawn above the top margin, raised by its own
                             ' measured height plus 13.
                             e.Graphics.DrawString(Header, New Drawing.Font(grdchart.Font, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top - _

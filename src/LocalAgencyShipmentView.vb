@@ -303,7 +303,6 @@ Public Class LocalAgencyShipmentView
                 Dim activeList As New ClientList(Of cFMGrowingSeason)
                 Dim deactivatedList As New ClientList(Of cFMGrowingSeason)
                 Dim seasonCount As Integer = 0
-                Dim baselist As New List(Of String)
                 Dim currentYear As Integer = System.DateTime.Now.Year
 
                 ' Counts every season starting in the current year. If all of them have status
