@@ -999,85 +999,85 @@ Partial Public Class EligibilityAssessmentView
         Dim logowidth As Single = 0.75
         Dim logopage1 As Single = 1.0
 
-        Dim accross As Single = logopage1
+        Dim lineTop As Single = logopage1
         ' The footer sits half an inch below the margin height, measured in inches.
         Dim footervalue As Single = CSng((e.MarginBounds.Height / 100) + 0.5)
-        accross = logopage1
+        lineTop = logopage1
 
         If Not _presenter.HeaderImage Is Nothing Then
             g.DrawImage(_presenter.HeaderImage, rowleft, rowtop, logowidth, logoheight)
         End If
         g.DrawString("WIC Program - Farmers' Market Assessment", titlefont, Brushes.Black, CSng(rowleft + logowidth + 2.5), rowtop + 0.3)
-        accross = accross + 0.4
+        lineTop = lineTop + 0.4
         If _assessmentInputPage = True Then
             _assessmentInputPage = False
             If Not _activeGrowingSeason Is Nothing Then
                 ' The season heading shows the year of the season end date.
-                g.DrawString(DatePart(DateInterval.Year, _activeGrowingSeason.SeasonEndDt.DateTime, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1).ToString & " Growing Season", bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.5), accross)
-                accross = accross + 0.4
-                g.DrawString(_activeGrowingSeason.SeasonStartDt.DateTime.ToString("MM/dd/yyyy") + " through " + _activeGrowingSeason.SeasonEndDt.DateTime.ToString("MM/dd/yyyy"), bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.2), accross)
+                g.DrawString(DatePart(DateInterval.Year, _activeGrowingSeason.SeasonEndDt.DateTime, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1).ToString & " Growing Season", bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.5), lineTop)
+                lineTop = lineTop + 0.4
+                g.DrawString(_activeGrowingSeason.SeasonStartDt.DateTime.ToString("MM/dd/yyyy") + " through " + _activeGrowingSeason.SeasonEndDt.DateTime.ToString("MM/dd/yyyy"), bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.2), lineTop)
             End If
-            accross = accross + 0.4
-            g.DrawString("Assessment Inputs", bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.6), accross)
-            accross = accross + 0.2
+            lineTop = lineTop + 0.4
+            g.DrawString("Assessment Inputs", bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.6), lineTop)
+            lineTop = lineTop + 0.2
             g.PageUnit = GraphicsUnit.Point
             g.PageUnit = GraphicsUnit.Inch
-            accross = accross + 0.2
-            g.DrawString("Budget Amount: ", basicprint, Brushes.Black, rowleft, accross)
+            lineTop = lineTop + 0.2
+            g.DrawString("Budget Amount: ", basicprint, Brushes.Black, rowleft, lineTop)
             If Not _activeGrowingSeason.BudgetAmt Is Nothing Then
-                g.DrawString(_activeGrowingSeason.BudgetAmt.Value.ToString("C"), basicprint, Brushes.Black, rowleft + 1.3, accross)
+                g.DrawString(_activeGrowingSeason.BudgetAmt.Value.ToString("C"), basicprint, Brushes.Black, rowleft + 1.3, lineTop)
             End If
-            accross = accross + 0.2
-            g.DrawString("Redemption Rate: ", basicprint, Brushes.Black, rowleft, accross)
+            lineTop = lineTop + 0.2
+            g.DrawString("Redemption Rate: ", basicprint, Brushes.Black, rowleft, lineTop)
             If Not _activeGrowingSeason.RedemptionPercent Is Nothing Then
-                g.DrawString(_activeGrowingSeason.RedemptionPercent.Value.ToString + "%", basicprint, Brushes.Black, rowleft + 1.3, accross)
+                g.DrawString(_activeGrowingSeason.RedemptionPercent.Value.ToString + "%", basicprint, Brushes.Black, rowleft + 1.3, lineTop)
             End If
-            accross = accross + 0.2
-            g.DrawString("Refusal Rate: ", basicprint, Brushes.Black, rowleft, accross)
+            lineTop = lineTop + 0.2
+            g.DrawString("Refusal Rate: ", basicprint, Brushes.Black, rowleft, lineTop)
             If Not _activeGrowingSeason.DeclinePercent Is Nothing Then
-                g.DrawString(_activeGrowingSeason.DeclinePercent.Value.ToString + "%", basicprint, Brushes.Black, rowleft + 1.3, accross)
+                g.DrawString(_activeGrowingSeason.DeclinePercent.Value.ToString + "%", basicprint, Brushes.Black, rowleft + 1.3, lineTop)
             End If
-            accross = accross + 0.3
-            g.DrawString("Participant Categories: ", basicfont, Brushes.Black, rowleft, accross)
+            lineTop = lineTop + 0.3
+            g.DrawString("Participant Categories: ", basicfont, Brushes.Black, rowleft, lineTop)
             If _activeGrowingSeason.PregnantIn Then
-                accross = accross + 0.2
-                g.DrawString("Pregnant", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Pregnant", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.BreastfeedingIn Then
-                accross = accross + 0.2
-                g.DrawString("Breastfeeding", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Breastfeeding", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.NotBreastfeedingIn Then
-                accross = accross + 0.2
-                g.DrawString("Not Breastfeeding", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Not Breastfeeding", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.Child_48to60In Then
-                accross = accross + 0.2
-                g.DrawString("Child (48-60 months)", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Child (48-60 months)", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.Child_36to47In Then
-                accross = accross + 0.2
-                g.DrawString("Child (36-47 months)", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Child (36-47 months)", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.Child_24to35In Then
-                accross = accross + 0.2
-                g.DrawString("Child (24-35 months)", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Child (24-35 months)", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.Child_18to23In Then
-                accross = accross + 0.2
-                g.DrawString("Child (18-23 months)", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Child (18-23 months)", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.Child_12to17In Then
-                accross = accross + 0.2
-                g.DrawString("Child (12-17 months)", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Child (12-17 months)", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.Infant_9to11In Then
-                accross = accross + 0.2
-                g.DrawString("Infants 9 to 12 months", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Infants 9 to 12 months", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             If _activeGrowingSeason.Infant_6to8In Then
-                accross = accross + 0.2
-                g.DrawString("Infants 6 to 8 months", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Infants 6 to 8 months", basicprint, Brushes.Black, rowleft, lineTop)
             End If
             ' Hands over to the county table on the next page, starting at its first row with
             ' fresh column positions.
@@ -1097,9 +1097,9 @@ Partial Public Class EligibilityAssessmentView
             ' continuation pages. Each visible grdFM column is 57 pt wide, starting 10 pt left
             ' of the margin. With a 36 pt margin that gives 26, 83, 140 pt and so on.
             If _countyIndex = 0 Then
-                accross = accross + 0.3
-                g.DrawString("Counties Selected", basicfont, Brushes.Black, rowleft, accross)
-                accross = accross + 0.2
+                lineTop = lineTop + 0.3
+                g.DrawString("Counties Selected", basicfont, Brushes.Black, rowleft, lineTop)
+                lineTop = lineTop + 0.2
                 g.PageUnit = GraphicsUnit.Point
                 Dim acrosspage As Int16 = CInt((rowleft * 72) - 10)
                 ' Hidden grid columns such as ffclinic and fflocalagency are skipped here and
@@ -1111,12 +1111,12 @@ Partial Public Class EligibilityAssessmentView
                     End If
                 Next
             Else
-                accross = accross + 0.3
-                g.DrawString("Counties Selected", basicfont, Brushes.Black, rowleft, accross)
-                accross = accross + 0.2
+                lineTop = lineTop + 0.3
+                g.DrawString("Counties Selected", basicfont, Brushes.Black, rowleft, lineTop)
+                lineTop = lineTop + 0.2
                 g.PageUnit = GraphicsUnit.Point
             End If
-            Dim rowat As Int16 = CInt(accross * 72)
+            Dim rowat As Int16 = CInt(lineTop * 72)
             Dim currentcolumn As Int16 = 0
             For Each col As DataGridViewColumn In Me.grdFM.Columns
                 If col.Visible Then
@@ -1207,32 +1207,32 @@ Partial Public Class EligibilityAssessmentView
             Dim heightf As Object = 18
             If _laIndex = 0 Then
 
-                accross = accross + 0.3
-                g.DrawString("Assessment Results", bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.5), accross)
-                accross = accross + 0.2
-                g.DrawString("Assessment Done on Date", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.3
+                g.DrawString("Assessment Results", bodyfont, Brushes.Black, CSng(rowleft + logowidth + 3.5), lineTop)
+                lineTop = lineTop + 0.2
+                g.DrawString("Assessment Done on Date", basicprint, Brushes.Black, rowleft, lineTop)
                 If Not _activeGrowingSeason.EstimatedDt Is Nothing Then
-                    g.DrawString(_activeGrowingSeason.EstimatedDt.Value.Date.ToShortDateString, basicprint, Brushes.Black, rowleft + 1.8, accross)
+                    g.DrawString(_activeGrowingSeason.EstimatedDt.Value.Date.ToShortDateString, basicprint, Brushes.Black, rowleft + 1.8, lineTop)
                 End If
-                accross = accross + 0.2
-                g.DrawString("Total Participants Eligible: ", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Total Participants Eligible: ", basicprint, Brushes.Black, rowleft, lineTop)
                 If Not _activeGrowingSeason.EstimatedPartCount Is Nothing Then
-                    g.DrawString(_activeGrowingSeason.EstimatedPartCount.Value.ToString("###,###,###"), basicprint, Brushes.Black, rowleft + 1.8, accross)
+                    g.DrawString(_activeGrowingSeason.EstimatedPartCount.Value.ToString("###,###,###"), basicprint, Brushes.Black, rowleft + 1.8, lineTop)
                 End If
-                accross = accross + 0.2
-                g.DrawString("Estimated Amount: ", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Estimated Amount: ", basicprint, Brushes.Black, rowleft, lineTop)
                 If Not _activeGrowingSeason.CalculatedEstimatedAmt Is Nothing Then
-                    g.DrawString(Decimal.Round(_activeGrowingSeason.CalculatedEstimatedAmt.Value, 2).ToString("C"), basicprint, Brushes.Black, rowleft + 1.8, accross)
+                    g.DrawString(Decimal.Round(_activeGrowingSeason.CalculatedEstimatedAmt.Value, 2).ToString("C"), basicprint, Brushes.Black, rowleft + 1.8, lineTop)
                 End If
-                accross = accross + 0.2
-                g.DrawString("Process Date: ", basicprint, Brushes.Black, rowleft, accross)
+                lineTop = lineTop + 0.2
+                g.DrawString("Process Date: ", basicprint, Brushes.Black, rowleft, lineTop)
                 If Not _activeGrowingSeason.ProcessDt Is Nothing Then
-                    g.DrawString(_activeGrowingSeason.ProcessDt.Value.Date.ToShortDateString, basicprint, Brushes.Black, rowleft + 1.8, accross)
+                    g.DrawString(_activeGrowingSeason.ProcessDt.Value.Date.ToShortDateString, basicprint, Brushes.Black, rowleft + 1.8, lineTop)
                 End If
 
-                accross = accross + 0.3
-                g.DrawString("Participant Eligible in Local Agencies Selected ", basicfont, Brushes.Black, rowleft, accross)
-                accross = accross + 0.2
+                lineTop = lineTop + 0.3
+                g.DrawString("Participant Eligible in Local Agencies Selected ", basicfont, Brushes.Black, rowleft, lineTop)
+                lineTop = lineTop + 0.2
                 g.PageUnit = GraphicsUnit.Point
                 ' Agency column positions are set only on the first results page and kept for
                 ' continuation pages.
@@ -1241,7 +1241,7 @@ Partial Public Class EligibilityAssessmentView
             Else
                 g.PageUnit = GraphicsUnit.Point
             End If
-            Dim rowatf As Int16 = CInt(accross * 72)
+            Dim rowatf As Int16 = CInt(lineTop * 72)
             Dim currentcolumnf As Int16 = 0
             For Each col As DataGridViewColumn In Me.grdFMLACount.Columns
                 If col.Visible Then

@@ -595,7 +595,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
         'Declare varialbes for this subrutine
         Dim tfont As New Font("Arial", 10, FontStyle.Regular)
         Dim tfontHeader As New Font("Tahoma", 10, FontStyle.Bold)
-        Dim tfontheadinge As New Font("Arial", 11, FontStyle.Bold)
+        Dim tfontHeading As New Font("Arial", 11, FontStyle.Bold)
         Dim tfontmainHeader As New Font("Arial", 12, FontStyle.Bold)
 
         Dim cpy As Single
@@ -606,9 +606,9 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
         yCord = (e.MarginBounds.Top / 100)
         xCord = e.MarginBounds.Left / 100
         xCord3 = 0.75
-        Dim cordx As Single = 0.5
-        Dim legheight As Single = 2.0
-        Dim legwidth As Single = 1
+        Dim footerImageHeight As Single = 0.5
+        Dim footerImageWidth As Single = 2.0
+        Dim firstLineTop As Single = 1
         ' With a 9.5-inch margin height, footheight1 is 10.0 and footcordy 9.5 inches. The footer
         ' image is drawn 2 by 0.5 inches at x 3.
         Dim footheight1 As Single = (e.MarginBounds.Height / 100) + 0.5
@@ -616,11 +616,11 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
         Dim footcordy As Single = footheight1 - 0.5
         'draw heading
         If _currentIndex = 0 Then
-            cpy = legwidth
+            cpy = firstLineTop
             oGraphic.DrawString("WIC Program-Farmers' Market Assessment", tfontmainHeader, Brushes.Black, xCord + xCord3 + 1.0, yCord + 0.3)
             cpy = cpy + 0.4
         Else
-            cpy = legwidth
+            cpy = firstLineTop
             oGraphic.DrawString("WIC Program-Farmers' Market Assessment", tfontmainHeader, Brushes.Black, xCord + xCord3 + 1.0, yCord + 0.3)
             cpy = cpy + 0.4
         End If
@@ -630,11 +630,11 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
         If _currAssessmentResult < 2 Then
             If _currAssessmentResult = 0 Then
                 If _pagechange = 0 Then
-                    oGraphic.DrawString("Growing Season", tfontheadinge, Brushes.Black, xCord + xCord3 + 1.4, cpy)
+                    oGraphic.DrawString("Growing Season", tfontHeading, Brushes.Black, xCord + xCord3 + 1.4, cpy)
                     cpy = cpy + 0.4
-                    oGraphic.DrawString("Checks Issued: ", tfontheadinge, Brushes.Black, xCord + xCord3 + 1.0, cpy)
+                    oGraphic.DrawString("Checks Issued: ", tfontHeading, Brushes.Black, xCord + xCord3 + 1.0, cpy)
                     cpy = cpy + 0.4
-                    oGraphic.DrawString("Assessment Inputs", tfontheadinge, Brushes.Black, xCord + xCord3 + 1.4, cpy)
+                    oGraphic.DrawString("Assessment Inputs", tfontHeading, Brushes.Black, xCord + xCord3 + 1.4, cpy)
                     cpy = cpy + 0.2
                     ' The unit switches to points (72 per inch) so the line can end at a fixed 312
                     ' points, which is why inch values are multiplied by 72.
@@ -799,13 +799,13 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
                 oGraphic.DrawString("Page " & (_currentIndex + 1).ToString & " of " & CalculateTotPage().ToString, tfont, Brushes.Black, xCord + 5.5, footheight1)
                 _currentIndex += 1
 
-                oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, legheight, cordx)
+                oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, footerImageWidth, footerImageHeight)
                 cpy = yT / 72
                 Exit Sub
             Else
                 oGraphic.PageUnit = GraphicsUnit.Inch
                 cpy += 0.3
-                oGraphic.DrawString("Assessment Results", tfontheadinge, Brushes.Black, xCord + xCord3 + 1.4, cpy)
+                oGraphic.DrawString("Assessment Results", tfontHeading, Brushes.Black, xCord + xCord3 + 1.4, cpy)
                 cpy += 0.2
                 oGraphic.PageUnit = GraphicsUnit.Point
                 Dim title2tempx As Single = 0.0
@@ -959,7 +959,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
 
                 oGraphic.DrawString("Page " & (_currentIndex + 1).ToString & " of " & CalculateTotPage().ToString, tfont, Brushes.Black, xCord + 5.5, footheight1)
 
-                oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, legheight, cordx)
+                oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, footerImageWidth, footerImageHeight)
                 cpy = yfT / 72
             End If
         End If
@@ -970,7 +970,7 @@ Public WriteOnly Property Presenter() As FMAssessmentViewPresenter
 
         oGraphic.PageUnit = GraphicsUnit.Inch
         e.HasMorePages = False
-        oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, legheight, cordx)
+        oGraphic.DrawImage(_presenter.FooterImage, footcordx, footcordy, footerImageWidth, footerImageHeight)
         oGraphic.DrawString("Page " & (_currentIndex + 1).ToString & " of " & CalculateTotPage().ToString, tfont, Brushes.Black, xCord + 5.5, footheight1)
         _currentIndex += 1
         oGraphic = Nothing

@@ -165,9 +165,9 @@ Public Class GrowingSeasonDetailView
 
             If CurrentBoundItem.isNew Or CurrentBoundItem.isChanged Then
 
-                Dim a As Boolean = ValidateData()
-                Me.baseNavigatorUserControl.Enabled = a
-                chkDeactivate.Enabled = a
+                Dim isValid As Boolean = ValidateData()
+                Me.baseNavigatorUserControl.Enabled = isValid
+                chkDeactivate.Enabled = isValid
             End If
 
         End If
@@ -183,9 +183,9 @@ Public Class GrowingSeasonDetailView
             ' recomputed here.
             If e.ListChangedType = System.ComponentModel.ListChangedType.ItemChanged Then
 
-                Dim a As Boolean = ValidateData()
-                Me.baseNavigatorUserControl.Enabled = a
-                chkDeactivate.Enabled = a
+                Dim isValid As Boolean = ValidateData()
+                Me.baseNavigatorUserControl.Enabled = isValid
+                chkDeactivate.Enabled = isValid
                 CheckCurrentGrowingSeason()
 
             End If
